@@ -160,7 +160,7 @@ Public Class UKIE_LOADER
                   End Function,
                   Function(el As XElement)
                       Return el.Attribute("value")?.Value
-                  End Function).ToDictionary()
+                  End Function)
 
                 AddCodeButtonOnAnother_UKIE_Tab_Button = GetSettingByKey(settings, "AddButtonCode")
                 AddUKIEtoHomeRibbon = GetSettingByKey(settings, "AddUKIEtoHomeRibbon")

@@ -27,8 +27,15 @@ internal static class Program
         foreach (var plugin in files.Skip(1))
             foreach (var type in Assembly.LoadFrom(plugin).GetTypes())
                 foreach (var method in type.GetMethods())
-                    foreach (CommandMethodAttribute a in method.GetCustomAttributes(typeof(CommandMethodAttribute), false))
-                        commands[a.GlobalName] = method;
+                {
+                    // A method whose signature names a type the runtime lacks (WPF) cannot be a command here.
+                    try
+                    {
+                        foreach (CommandMethodAttribute a in method.GetCustomAttributes(typeof(CommandMethodAttribute), false))
+                            commands[a.GlobalName] = method;
+                    }
+                    catch (FileNotFoundException) { }
+                }
 
         while (true)
         {
