@@ -38,6 +38,33 @@ namespace Autodesk.Consulting.Civil3D.UKIE_ExportForConstruction
             InitializeComponent();
         }
 
+        private void UKIE_EFC_Load(object sender, EventArgs e)
+        {
+            XMLUtils.dwg = XMLUtils.ReadXMLFileContents(acDoc);
+
+            // the drawing's layers for "Use Existing AutoCAD Layer"
+            using (AcApDbMgd.Transaction tr = acDoc.TransactionManager.StartTransaction())
+            {
+                AcDbBaseMgd.LayerTable layers = (AcDbBaseMgd.LayerTable)tr.GetObject(acDbDoc.LayerTableId, AcApDbMgd.OpenMode.ForRead);
+                foreach (AcDbBaseMgd.ObjectId layerId in layers)
+                {
+                    cmbLayer.Items.Add(((AcDbBaseMgd.LayerTableRecord)tr.GetObject(layerId, AcApDbMgd.OpenMode.ForRead)).Name);
+                }
+                tr.Commit();
+            }
+
+            UpdateCorridorCombobox();
+            UpdateSiteCombobox();
+            ValidateAllCorridorsAndSitesInXML();
+            UpdateFormFromDrawingObject();
+            cmbLayer.Enabled = chkLayer.Checked;
+            txtFileSave.Enabled = btnFileSave.Enabled = chkOpenDrawing.Enabled = chk2DExport.Enabled = chkSaveNewDrawing.Checked;
+
+            // selecting the saved corridor and site fills the feature line lists through their handlers
+            cmbCorridors.SelectedItem = cmbCorridors.Items.Contains(XMLUtils.dwg.SelectedCorridor ?? "") ? XMLUtils.dwg.SelectedCorridor : "<All Corridors>";
+            cmbSites.SelectedItem = cmbSites.Items.Contains(XMLUtils.dwg.SelectedSite ?? "") ? XMLUtils.dwg.SelectedSite : "<All Sites>";
+        }
+
         private void UpdateFormFromDrawingObject()
         {
             // Checkbox - Use existing AutoCAD Layer 
