@@ -200,7 +200,6 @@ Partial Class ReportForm_RailTurnout
         resources.ApplyResources(Me.ListViewCriticals, "ListViewCriticals")
         Me.ListViewCriticals.AutoArrange = False
         Me.ListViewCriticals.CheckBoxes = True
-        Me.ListViewCriticals.Groups.AddRange(New System.Windows.Forms.ListViewGroup() {CType(resources.GetObject("ListViewCriticals.Groups"), System.Windows.Forms.ListViewGroup), CType(resources.GetObject("ListViewCriticals.Groups1"), System.Windows.Forms.ListViewGroup)})
         Me.ListViewCriticals.MultiSelect = False
         Me.ListViewCriticals.Name = "ListViewCriticals"
         Me.ListViewCriticals.ShowItemToolTips = True

@@ -628,6 +628,7 @@ Public Class ReportForm_RailTurnout
                 If itemNum >= 1 Then
                     Dim item As System.Windows.Forms.ListViewItem
                     item = ListViewCriticals.SelectedItems(0).Clone()
+                    item.Selected = False  ' Mono's Clone copies the selection too, and the original must stay the one selected
                     ListViewCriticals.Items.Insert(itemNum - 1, item)
                     ListViewCriticals.SelectedItems(0).Remove()
                     item.Selected = True
@@ -649,6 +650,7 @@ Public Class ReportForm_RailTurnout
                 If itemNum + 2 <= ListViewCriticals.Items.Count Then
                     Dim item As ListViewItem
                     item = ListViewCriticals.SelectedItems(0).Clone()
+                    item.Selected = False
                     ListViewCriticals.Items.Insert(itemNum + 2, item)
                     ListViewCriticals.SelectedItems(0).Remove()
                     item.Selected = True
@@ -674,6 +676,7 @@ Public Class ReportForm_RailTurnout
                 If itemNum >= 1 Then
                     Dim item As System.Windows.Forms.ListViewItem
                     item = ListViewToProcess.SelectedItems(0).Clone()
+                    item.Selected = False
                     ListViewToProcess.Items.Insert(itemNum - 1, item)
                     ListViewToProcess.SelectedItems(0).Remove()
                     item.Selected = True
@@ -693,6 +696,7 @@ Public Class ReportForm_RailTurnout
                 If itemNum + 2 <= ListViewToProcess.Items.Count Then
                     Dim item As System.Windows.Forms.ListViewItem
                     item = ListViewToProcess.SelectedItems(0).Clone()
+                    item.Selected = False
                     ListViewToProcess.Items.Insert(itemNum + 2, item)
                     ListViewToProcess.SelectedItems(0).Remove()
                     item.Selected = True
