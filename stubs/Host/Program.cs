@@ -23,6 +23,11 @@ internal static class Program
         HostApplicationServices.RootFolder = Path.GetFullPath(root ?? Path.GetDirectoryName(drawing)) + Path.DirectorySeparatorChar;
         var document = Application.DocumentManager.Open(drawing, false);
 
+        // A plug-in's own dependencies are found beside it, whatever version is asked for.
+        AppDomain.CurrentDomain.AssemblyResolve += (sender, e) => files.Skip(1)
+            .Select(p => Path.Combine(Path.GetDirectoryName(Path.GetFullPath(p)), new AssemblyName(e.Name).Name + ".dll"))
+            .Where(File.Exists).Select(Assembly.LoadFrom).FirstOrDefault();
+
         var commands = new Dictionary<string, MethodInfo>(StringComparer.OrdinalIgnoreCase);
         foreach (var plugin in files.Skip(1))
             foreach (var type in Assembly.LoadFrom(plugin).GetTypes())
