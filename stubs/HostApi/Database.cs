@@ -256,7 +256,11 @@ namespace Autodesk.AutoCAD.DatabaseServices
 
         internal void Remove(DBObject o)
         {
-            foreach (var child in o.children.ToList()) Find(child.Handle)?.Let(Remove);
+            foreach (var child in o.children.ToList())
+            {
+                var c = Find(child.Handle);
+                if (c != null) Remove(c);
+            }
             Find(o.owner)?.children.Remove(o.ObjectId);
             objects.Remove(o.handle);
         }
@@ -312,11 +316,6 @@ namespace Autodesk.AutoCAD.DatabaseServices
             foreach (var child in record.Live) CloneInto(record.db.Find(child.Handle), existing);
             return existing.ObjectId;
         }
-    }
-
-    internal static class Functional
-    {
-        internal static void Let<T>(this T value, Action<T> action) => action(value);
     }
 
     public static class SymbolUtilityServices

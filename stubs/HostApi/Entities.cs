@@ -295,8 +295,6 @@ namespace Autodesk.AutoCAD.DatabaseServices
         public ObjectId AppendVertex(PolylineVertex3d vertexToAppend) => db.AddObject(vertexToAppend, this).ObjectId;
 
         internal List<Point3d> Points => Live.Select(id => ((PolylineVertex3d)db.Find(id.Handle)).Position).ToList();
-        public Point3d StartPoint => Points.First();
-        public Point3d EndPoint => Points.Last();
 
         public IEnumerator<ObjectId> GetEnumerator() => Live.GetEnumerator();
         IEnumerator IEnumerable.GetEnumerator() => GetEnumerator();

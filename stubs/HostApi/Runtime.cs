@@ -49,7 +49,6 @@ namespace Autodesk.AutoCAD.Runtime
         }
 
         public string Name => "AcDb" + type.Name;
-        internal Type ManagedType => type;
     }
 
     [AttributeUsage(AttributeTargets.Method, AllowMultiple = true)]
@@ -88,7 +87,6 @@ namespace Autodesk.AutoCAD.Geometry
         public static Point3d Origin => new Point3d(0, 0, 0);
         public double DistanceTo(Point3d p) => Math.Sqrt((X - p.X) * (X - p.X) + (Y - p.Y) * (Y - p.Y) + (Z - p.Z) * (Z - p.Z));
         public bool IsEqualTo(Point3d p) => DistanceTo(p) < 1e-9;
-        public Point3d TransformBy(Matrix3d m) => m.Apply(this);
         public override string ToString() => $"({X},{Y},{Z})";
     }
 

@@ -73,7 +73,6 @@ namespace Autodesk.Windows
     public class RibbonTab
     {
         public string Id { get; set; }
-        public string Title { get; set; }
         public ObservableCollection<RibbonPanel> Panels { get; } = new ObservableCollection<RibbonPanel>();
         public RibbonPanel FindPanel(string id) => Panels.FirstOrDefault(p => p.Source.Id == id);
     }
