@@ -576,11 +576,7 @@ namespace Autodesk.Consulting.Civil3D.UKIE_ExportForConstruction
                         {
                             AcDbBaseMgd.Entity polyA = (AcDbBaseMgd.Entity)tr.GetObject(pID, AcApDbMgd.OpenMode.ForRead);
 
-                            // The inner loop stops one short of the count, so the last Id in
-                            // polysToJoin is never tried as polyB for any polyA; a polyline that
-                            // ends up last in the collection can only be joined when it is itself
-                            // polyA.
-                            for (var i = 0; i < (polysToJoin.Count - 1); i++)
+                            for (var i = 0; i < polysToJoin.Count; i++)
                             {
                                 try //note, these could be removed as ObjectId might produce NULL objects
                                 {

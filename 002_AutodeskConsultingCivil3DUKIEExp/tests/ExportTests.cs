@@ -245,7 +245,7 @@ namespace Autodesk.Consulting.Civil3D.UKIE_ExportForConstruction.Tests
             using (var tr = db.TransactionManager.StartTransaction())
             {
                 var ms = (BlockTableRecord)tr.GetObject(SymbolUtilityServices.GetBlockModelSpaceId(db), OpenMode.ForWrite);
-                foreach (var (layer, x0, x1) in new[] { ("C-KERB", 0, 10), ("C-TOPO", 10, 20), ("C-KERB", 20, 30), ("C-KERB", 10, 20) })
+                foreach (var (layer, x0, x1) in new[] { ("C-TOPO", 10, 20), ("C-KERB", 0, 10), ("C-KERB", 20, 30), ("C-KERB", 10, 20), ("C-KERB", 30, 40) })
                 {
                     var points = new Autodesk.AutoCAD.Geometry.Point3dCollection { new Autodesk.AutoCAD.Geometry.Point3d(x0, 0, 0), new Autodesk.AutoCAD.Geometry.Point3d(x1, 0, 0) };
                     var pline = new Polyline3d(Poly3dType.SimplePoly, points, false);
@@ -259,7 +259,7 @@ namespace Autodesk.Consulting.Civil3D.UKIE_ExportForConstruction.Tests
                 .Invoke(form, new object[] { polys, new ObjectIdCollection(), new ObjectIdCollection() }));
 
             var result = Polylines(db).Select(p => (p.Layer, p.Points.Count, p.Points.Min(v => v.Item1), p.Points.Max(v => v.Item1))).OrderBy(p => p.Layer).ToList();
-            Assert.Equal(new[] { ("C-KERB", 4, 0.0, 30.0), ("C-TOPO", 2, 10.0, 20.0) }, result);
+            Assert.Equal(new[] { ("C-KERB", 5, 0.0, 40.0), ("C-TOPO", 2, 10.0, 20.0) }, result);
             Assert.Equal(2, polys.Count);
         }
     }

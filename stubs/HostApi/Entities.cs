@@ -88,7 +88,18 @@ namespace Autodesk.AutoCAD.DatabaseServices
         private string layer = "0";
         private Color color = Color.FromColorIndex(ColorMethod.ByLayer, 256);
 
-        public string Layer { get => layer; set { Touch(); layer = value; } }
+        /// <summary>Refuses a layer that the drawing's layer table lacks; an entity in no drawing yet is checked against the active one.</summary>
+        public string Layer
+        {
+            get => layer;
+            set
+            {
+                var d = db ?? ApplicationServices.Core.Application.DocumentManager.MdiActiveDocument?.Database;
+                if (d != null && !((LayerTable)d.Find(d.LayerTableId.Handle)).Has(value)) throw new InvalidOperationException("eKeyNotFound: " + value);
+                Touch();
+                layer = value;
+            }
+        }
         public Color Color { get => color; set { Touch(); color = value; } }
         internal bool GraphicsModified;
 
