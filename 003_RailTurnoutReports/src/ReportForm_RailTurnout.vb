@@ -669,16 +669,15 @@ Public Class ReportForm_RailTurnout
     Private Sub ButtonMoveTurnoutUp_Click(sender As Object, e As EventArgs) Handles ButtonMoveTurnoutUp.Click
         Try
             Dim itemNum As Integer
-            ' The turnout list uses the same clone, insert and remove steps as the critical points
-            ' list.
+            ' The row itself is moved, not a clone: Mono's clone loses the cells' Tags that the
+            ' report reads, and shows only the first cell.
             If ListViewToProcess.SelectedItems.Count = 1 Then
                 itemNum = ListViewToProcess.SelectedIndices(0)
                 If itemNum >= 1 Then
                     Dim item As System.Windows.Forms.ListViewItem
-                    item = ListViewToProcess.SelectedItems(0).Clone()
-                    item.Selected = False
+                    item = ListViewToProcess.SelectedItems(0)
+                    item.Remove()
                     ListViewToProcess.Items.Insert(itemNum - 1, item)
-                    ListViewToProcess.SelectedItems(0).Remove()
                     item.Selected = True
                 End If
             End If
@@ -691,14 +690,11 @@ Public Class ReportForm_RailTurnout
             Dim itemNum As Integer
             If ListViewToProcess.SelectedItems.Count = 1 Then
                 itemNum = ListViewToProcess.SelectedIndices(0)
-                ' The same itemNum + 2 insert position applies here as in the critical points
-                ' move-down.
                 If itemNum + 2 <= ListViewToProcess.Items.Count Then
                     Dim item As System.Windows.Forms.ListViewItem
-                    item = ListViewToProcess.SelectedItems(0).Clone()
-                    item.Selected = False
-                    ListViewToProcess.Items.Insert(itemNum + 2, item)
-                    ListViewToProcess.SelectedItems(0).Remove()
+                    item = ListViewToProcess.SelectedItems(0)
+                    item.Remove()
+                    ListViewToProcess.Items.Insert(itemNum + 1, item)
                     item.Selected = True
                 End If
             End If

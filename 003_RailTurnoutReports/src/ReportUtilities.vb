@@ -63,7 +63,8 @@ Public Class ReportFormat
     ''' <summary>
     ''' The value to the drawing's precision and rounding: 1234.5678 with precision 3 is "1234.568"
     ''' (normal), "1234.568" (up) or "1234.567" (truncate). With showSign, a sign setting of always
-    ''' puts "+" before values that are not negative, and none leaves the sign out.
+    ''' puts "+" before values that are not negative, and none leaves the sign out. Each mode first
+    ''' rounds |value| x 10^precision to 6 places, so 1.005 (stored a hair below) gives "1.01".
     ''' </summary>
     Public Shared Function FormatDistance(ByVal value As Double, ByVal unit As Integer, ByVal precision As Integer, ByVal rounding As AECC.Interop.Land.AeccRoundingType, ByVal sign As AECC.Interop.Land.AeccSignType, ByVal showSign As Boolean) As String
         Dim factor As Double = Math.Pow(10, precision)
@@ -74,7 +75,7 @@ Public Class ReportFormat
             Case AECC.Interop.Land.AeccRoundingType.aeccRoundingTruncate
                 rounded = Math.Sign(value) * Math.Floor(Math.Round(Math.Abs(value) * factor, 6)) / factor
             Case Else
-                rounded = Math.Round(value, precision, MidpointRounding.AwayFromZero)
+                rounded = Math.Sign(value) * Math.Round(Math.Round(Math.Abs(value) * factor, 6), MidpointRounding.AwayFromZero) / factor
         End Select
         Dim text As String = Math.Abs(rounded).ToString("F" & precision, Globalization.CultureInfo.InvariantCulture)
         If showSign AndAlso sign = AECC.Interop.Land.AeccSignType.aeccSignNone Then Return text

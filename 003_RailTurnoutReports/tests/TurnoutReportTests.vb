@@ -77,6 +77,7 @@ Public Class TurnoutReportTests
 
     <Fact>
     Public Sub R3_TurnoutsAreAddedOnceMovedAndDeletedAndPointsMoved()
+        Dim html = Path.Combine(folder, "moved.html")
         Report(Sub(form)
                    Dim turnouts = C(Of ListView)(form, "ListViewToProcess")
                    Add(form, "TO-01")
@@ -106,26 +107,43 @@ Public Class TurnoutReportTests
                    points.Items(0).Selected = True
                    C(Of Button)(form, "ButtonMoveDown").PerformClick()
                    Assert.Equal({"Point of Switch+", "Begin of Turnout+", "Custom Marker", "Stray Point+", "End of Turnout+"}, Texts(points))
+
+                   ' a moved row keeps its cells and what they point at, so the report follows the new order
+                   turnouts.Items(1).Selected = True
+                   C(Of Button)(form, "ButtonMoveTurnoutUp").PerformClick()
+                   Assert.Equal({"TO-02|UIC60-500-1:12|Mainline|Mainline FG|Diverted 2|Diverted 2 FG", "TO-01|UIC60-300-1:9|Mainline|Mainline EG|Diverted 1|Diverted 1 FG"}, Rows(turnouts))
+                   C(Of TextBox)(form, "TextBox_SaveReport").Text = html
+                   C(Of Button)(form, "Button_CreateReport").PerformClick()
                End Sub)
+
+        Dim models = Text.RegularExpressions.Regex.Matches(File.ReadAllText(html), "UK Rail:([^)]*)").Cast(Of Text.RegularExpressions.Match).Select(Function(m) m.Groups(1).Value)
+        Assert.Equal({"UIC60-500-1:12", "UIC60-300-1:9"}, models)
     End Sub
 
     <Fact>
     Public Sub R4_CreateReportChecksItsInputsThenWritesTheReport()
         Dim html = Path.Combine(folder, "report.html")
-        Report(Sub(form)
-                   Dim points = C(Of ListView)(form, "ListViewCriticals")
-                   Dim ticked = points.CheckedItems.Cast(Of ListViewItem).ToList()
-                   ticked.ForEach(Sub(i) i.Checked = False)
-                   C(Of Button)(form, "Button_CreateReport").PerformClick()
-                   ticked.ForEach(Sub(i) i.Checked = True)
-                   C(Of Button)(form, "Button_CreateReport").PerformClick()
+        ' a user's culture with a decimal comma still reads the tolerance as 0.25
+        Dim culture = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+        Try
+            Report(Sub(form)
+                       Dim points = C(Of ListView)(form, "ListViewCriticals")
+                       Dim ticked = points.CheckedItems.Cast(Of ListViewItem).ToList()
+                       ticked.ForEach(Sub(i) i.Checked = False)
+                       C(Of Button)(form, "Button_CreateReport").PerformClick()
+                       ticked.ForEach(Sub(i) i.Checked = True)
+                       C(Of Button)(form, "Button_CreateReport").PerformClick()
 
-                   Add(form, "TO-01")
-                   C(Of TextBox)(form, "TextBox_SaveReport").Text = html
-                   C(Of Button)(form, "Button_CreateReport").PerformClick()
-                   C(Of Button)(form, "Button_Done").PerformClick()
-                   Assert.False(form.Visible)
-               End Sub)
+                       Add(form, "TO-01")
+                       C(Of TextBox)(form, "TextBox_SaveReport").Text = html
+                       C(Of Button)(form, "Button_CreateReport").PerformClick()
+                       C(Of Button)(form, "Button_Done").PerformClick()
+                       Assert.False(form.Visible)
+                   End Sub)
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = culture
+        End Try
 
         Assert.Equal({"Please tick at least one critical point", "Please add at least one turnout by clicking the '+' button"}, driver.Messages)
         Dim written = File.ReadAllText(html)
@@ -158,6 +176,19 @@ Public Class TurnoutReportTests
         Assert.Contains("End of Turnout" & vbTab & "160.000" & vbTab & "6.000" & vbTab & "0+160.00 (101.60)" & vbTab & "0+040.45 (101.60)" & vbTab, lines)
         Assert.StartsWith("<!DOCTYPE html>", File.ReadAllText(word))
         Assert.Contains("Rechtswert", File.ReadAllText(word))
+    End Sub
+
+    <Fact>
+    Public Sub DistancesAreRoundedAsTheDrawingSettingsSay()
+        Dim normal = AECC.Interop.Land.AeccRoundingType.aeccRoundingNormal
+        Dim negative = AECC.Interop.Land.AeccSignType.aeccSignNegative
+        ' a value stored a hair below its midpoint still rounds away from zero
+        Assert.Equal("1.01", ReportFormat.FormatDistance(1.005, 1, 2, normal, negative, False))
+        Assert.Equal("-1.01", ReportFormat.FormatDistance(-1.005, 1, 2, normal, negative, False))
+        Assert.Equal("1.01", ReportFormat.FormatDistance(1.001, 1, 2, AECC.Interop.Land.AeccRoundingType.aeccRoundingUp, negative, False))
+        Assert.Equal("-1.00", ReportFormat.FormatDistance(-1.009, 1, 2, AECC.Interop.Land.AeccRoundingType.aeccRoundingTruncate, negative, False))
+        Assert.Equal("+0.50", ReportFormat.FormatDistance(0.5, 1, 2, normal, AECC.Interop.Land.AeccSignType.aeccSignAlways, True))
+        Assert.Equal("0.50", ReportFormat.FormatDistance(-0.5, 1, 2, normal, AECC.Interop.Land.AeccSignType.aeccSignNone, True))
     End Sub
 
     <Fact>

@@ -268,9 +268,13 @@ namespace Autodesk.Civil.DatabaseServices
         }
 
         public string[] GetCustomParameters() => data.Elements("Parameter").Select(p => (string)p.Attribute("name")).ToArray();
+        /// <summary>A numeric value comes back as a Double, any other as its text.</summary>
         public object GetCustomParameterValue(string parameterName)
-            => (string)data.Elements("Parameter").FirstOrDefault(p => (string)p.Attribute("name") == parameterName)?.Attribute("value")
-               ?? throw new ArgumentException("No parameter " + parameterName);
+        {
+            var text = (string)data.Elements("Parameter").FirstOrDefault(p => (string)p.Attribute("name") == parameterName)?.Attribute("value")
+                       ?? throw new ArgumentException("No parameter " + parameterName);
+            return double.TryParse(text, NumberStyles.Float, CultureInfo.InvariantCulture, out var number) ? (object)number : text;
+        }
 
         private IEnumerable<XElement> Entry(string entryName)
             => entryName == "default" ? data.Elements("Point") : throw new ArgumentException("No entry " + entryName);
