@@ -256,6 +256,7 @@ Public Class FrontEndSignGUI
                             File.Delete(filename)
                         End If
                         imageout.Save(filename)
+                        imageout.Dispose()
                     Next
                 End Using
             End Using
@@ -268,8 +269,12 @@ Public Class FrontEndSignGUI
             Exit Sub
         End If
         Dim selectedSign As SignInfo = ButtonInsert.Tag
-        ' The text is converted to Double implicitly. Non-numeric text, such as the designer
-        ' default "XXX", throws here.
+        ' The text is converted to Double implicitly, so non-numeric text, such as the designer
+        ' default "XXX", is refused first.
+        If Not IsNumeric(TextBoxManual.Text) Then
+            MsgBox("Enter the size as a number")
+            Exit Sub
+        End If
         Dim SignMaxSize As Double =
                 TextBoxManual.Text
         If selectedSign.Shape = "Directional" Then
@@ -295,13 +300,13 @@ Public Class FrontEndSignGUI
         Me.Hide()
         Dim pntOpt As PromptPointOptions = New PromptPointOptions("Choose an insertion point:")
         Dim pntRes As PromptPointResult = ED.GetPoint(pntOpt)
-        InsertRemoteBlockIntoDrawing(doc, selectedSign, ED, pntRes.Value, CType(SignMaxSize, String), DirectionalStyles)
+        If pntRes.Status = PromptStatus.OK Then InsertRemoteBlockIntoDrawing(doc, selectedSign, ED, pntRes.Value, CType(SignMaxSize, String), DirectionalStyles)
         Me.Show()
     End Sub
 
     Private Sub CheckTransportStyles(CurrentDrawing As Document)
         Try
-            Using db As Database = CurrentDrawing.Database
+            Dim db As Database = CurrentDrawing.Database
                 Using StyleCheck As Transaction = CurrentDrawing.Database.TransactionManager.StartTransaction
                     Using StyleTable As TextStyleTable = StyleCheck.GetObject(db.TextStyleTableId, OpenMode.ForRead)
                         ' The table is upgraded and the transaction committed only when at least
@@ -354,7 +359,6 @@ Public Class FrontEndSignGUI
                         End If
                     End Using
                 End Using
-            End Using
         Catch
             ' Any failure while checking or adding styles ends up here, and none of the additions
             ' are kept.
@@ -508,7 +512,7 @@ Public Class FrontEndSignGUI
         Next
         MsgBox("Inserted all blocks. will now created images")
         Using tr As Transaction = doc.TransactionManager.StartTransaction()
-            Using db As Database = doc.Database
+            Dim db As Database = doc.Database
                 Using btr As BlockTable = tr.GetObject(db.BlockTableId, OpenMode.ForRead)
                     For Each objId In CType(btr, SymbolTable)
                         Using btrd As BlockTableRecord = tr.GetObject(objId, OpenMode.ForRead)
@@ -526,13 +530,14 @@ Public Class FrontEndSignGUI
                                         File.Delete(filename)
                                     End If
                                     imageout.Save(filename)
+                                    imageout.Dispose()
                                 End If
                             Next
                         End Using
                     Next
                 End Using
-            End Using
         End Using
+        Me.Show()
     End Sub
 
 

@@ -150,11 +150,11 @@ Public Module UKIESIGNER
         For Each item In ImageListings
 
             If BlockName = Strings.Left(item.Key, Strings.Len(item.Key) - 4) Then
-                Using stream As New FileStream(item.Value, FileMode.Open)
+                Using stream As New FileStream(item.Value, FileMode.Open, FileAccess.Read), StreamImage As Image = Bitmap.FromStream(stream)
                     ' Copying into a new Bitmap detaches the image from the stream, which closes
-                    ' on return. A bitmap read straight from a stream needs that stream to stay
-                    ' open.
-                    Dim MyImage As New Bitmap(Bitmap.FromStream(stream))
+                    ' on return with the image read from it. A bitmap read straight from a stream
+                    ' needs that stream to stay open.
+                    Dim MyImage As New Bitmap(StreamImage)
                     Return MyImage
                 End Using
             End If
@@ -209,7 +209,7 @@ Public Module UKIESIGNER
         Dim DoesExist As Boolean = False
 
         Try
-            Using db As Database = CurrentlyOpenDrawing.Database
+            Dim db As Database = CurrentlyOpenDrawing.Database
                 Using tr As Transaction = db.TransactionManager.StartTransaction
 
                     Dim BT As BlockTable = tr.GetObject(db.BlockTableId, OpenMode.ForRead)
@@ -225,7 +225,6 @@ Public Module UKIESIGNER
                     BT.Dispose()
                 End Using
 
-            End Using
         Catch
             MsgBox("Error: Unable TypeOf find status Of block", MsgBoxStyle.Exclamation, "DoesBlockExist")
         End Try
@@ -240,7 +239,7 @@ Public Module UKIESIGNER
         If BlockName = NewBlockName Then Return True
         Dim Result = False
         Try
-            Using db As Database = CurrentlyOpenDrawing.Database
+            Dim db As Database = CurrentlyOpenDrawing.Database
                 Using tr As Transaction = db.TransactionManager.StartTransaction
 
                     Dim BT As BlockTable = tr.GetObject(db.BlockTableId, OpenMode.ForRead)
@@ -258,7 +257,6 @@ Public Module UKIESIGNER
                     BT.Dispose()
                 End Using
 
-            End Using
         Catch
 
         End Try
@@ -273,7 +271,7 @@ Public Module UKIESIGNER
     Public Function DeleteLastEntity(CurrentlyOpenDrawing As Document) As Integer
         Dim ErasedCount As Integer = 0
         Dim Ed As Editor = CurrentlyOpenDrawing.Editor
-        Using db As Database = CurrentlyOpenDrawing.Database
+        Dim db As Database = CurrentlyOpenDrawing.Database
             Using tr As Transaction = db.TransactionManager.StartTransaction
                 Dim SelSet = Ed.SelectLast.Value
                 If SelSet.Count > 0 Then
@@ -287,21 +285,19 @@ Public Module UKIESIGNER
                 tr.Commit()
             End Using
 
-        End Using
         Return ErasedCount
     End Function
 
 
     ''' <summary>
     ''' Erases every reference named BlockName in model or paper space and returns the count. On an
-    ''' exception, the count reached so far is returned and the erasures are rolled back, since the
-    ''' commit is skipped.
+    ''' exception the erasures are rolled back, since the commit is skipped, and 0 is returned.
     ''' </summary>
     Public Function DeleteBlockRefs(CurrentlyOpenDrawing As Document, BlockName As String, ModelSpace As Boolean) As Integer
         Dim NumberErased As Integer = 0
 
         Try
-            Using db As Database = CurrentlyOpenDrawing.Database
+            Dim db As Database = CurrentlyOpenDrawing.Database
                 Using tr As Transaction = db.TransactionManager.StartTransaction
 
                     Dim MySpace As BlockTableRecord = Nothing
@@ -334,9 +330,8 @@ Public Module UKIESIGNER
                     MySpace.Dispose()
 
                 End Using
-            End Using
         Catch
-
+            NumberErased = 0
         End Try
 
         Return NumberErased
@@ -395,7 +390,7 @@ Public Module UKIESIGNER
 
             Else
 
-                Using db As Database = CurrentlyOpenDrawing.Database
+                Dim db As Database = CurrentlyOpenDrawing.Database
                     ' Each call runs and commits its own transaction, so the layers exist before
                     ' the block's entities are pointed at them.
                     CheckOrmakeLayer(Legendlayer, db)
@@ -468,7 +463,6 @@ Public Module UKIESIGNER
                         tr.Commit()
                     End Using
 
-                End Using
 
             End If
 
@@ -524,7 +518,7 @@ Public Module UKIESIGNER
     Public Function UpdateGraphicsInLastObect(CurrentlyOpenDrawing As Document) As Integer
         Dim UpdatedCount As Integer = 0
         Dim Ed As Editor = CurrentlyOpenDrawing.Editor
-        Using db As Database = CurrentlyOpenDrawing.Database
+        Dim db As Database = CurrentlyOpenDrawing.Database
             Using tr As Transaction = db.TransactionManager.StartTransaction
                 Dim SelSet = Ed.SelectLast.Value
                 If SelSet.Count > 0 Then
@@ -534,13 +528,11 @@ Public Module UKIESIGNER
                     ' Flags the reference's graphics as changed so it redraws with the edited
                     ' definition.
                     TempObject.RecordGraphicsModified(True)
-                    UpdatedCount += 1
                     TempObject.Dispose()
 
                 End If
                 tr.Commit()
             End Using
-        End Using
         Return UpdatedCount
     End Function
     ''' <summary>
@@ -549,7 +541,7 @@ Public Module UKIESIGNER
     ''' </summary>
     Public Function UpdateBlockReference(CurrentlyOpenDrawing As Document, BlockName As String, ModelSpace As Boolean) As Integer
         Dim NumberUpdated As Integer = 0
-        Using db As Database = CurrentlyOpenDrawing.Database
+        Dim db As Database = CurrentlyOpenDrawing.Database
             Using tr As Transaction = db.TransactionManager.StartTransaction
 
                 Dim MySpace As BlockTableRecord = Nothing
@@ -579,7 +571,6 @@ Public Module UKIESIGNER
                 tr.Commit()
 
             End Using
-        End Using
         Return NumberUpdated
     End Function
 
@@ -595,7 +586,7 @@ Public Module UKIESIGNER
         Dim ScaleFactor = DetermineScaleFactor(SignInformation, DeclaredSize)
 
 
-        Using db As Database = CurrentlyOpenDrawing.Database
+        Dim db As Database = CurrentlyOpenDrawing.Database
             Using tr As Transaction = db.TransactionManager.StartTransaction
                 Using BT As BlockTable = tr.GetObject(db.BlockTableId, OpenMode.ForRead, True)
 
@@ -636,7 +627,6 @@ Public Module UKIESIGNER
 
                 tr.Commit()
             End Using
-        End Using
 
         Return ScaleFactor
     End Function
@@ -665,19 +655,23 @@ Public Module UKIESIGNER
             Dim oldCMDECHO As Short = GetSystemVariable("cmdecho")
             Dim oldAttreq As Short = GetSystemVariable("attreq")
             ' Echo and attribute prompts are switched off so the scripted command runs without
-            ' asking for attribute values. Both are restored straight after the command.
+            ' asking for attribute values. Both are restored straight after the command, even when
+            ' it fails.
             SetSystemVariable("cmdecho", 0)
             SetSystemVariable("attreq", 0)
-            ' The two branches answer different prompt sequences. A uniformly scaling block asks
-            ' for one scale and then rotation; any other block asks for X and Y scales and then
-            ' rotation. A mismatch would feed the rotation into a scale prompt.
-            If SignInformation.UniformScale Then
-                AcadEd.Command("-INSERTCONTENT", SignInformation.Container, SignInformation.BaseBlockName, insertionPoint, 1, 0)
-            Else
-                AcadEd.Command("-INSERTCONTENT", SignInformation.Container, SignInformation.BaseBlockName, insertionPoint, 1, 1, 0)
-            End If
-            SetSystemVariable("attreq", oldAttreq)
-            SetSystemVariable("cmdecho", oldCMDECHO)
+            Try
+                ' The two branches answer different prompt sequences. A uniformly scaling block asks
+                ' for one scale and then rotation; any other block asks for X and Y scales and then
+                ' rotation. A mismatch would feed the rotation into a scale prompt.
+                If SignInformation.UniformScale Then
+                    AcadEd.Command("-INSERTCONTENT", SignInformation.Container, SignInformation.BaseBlockName, insertionPoint, 1, 0)
+                Else
+                    AcadEd.Command("-INSERTCONTENT", SignInformation.Container, SignInformation.BaseBlockName, insertionPoint, 1, 1, 0)
+                End If
+            Finally
+                SetSystemVariable("attreq", oldAttreq)
+                SetSystemVariable("cmdecho", oldCMDECHO)
+            End Try
 
 
             ' -INSERTCONTENT leaves a reference behind, and only its definition is wanted, so the
@@ -720,7 +714,7 @@ Public Module UKIESIGNER
         ' command context.
         Using acDocLock As DocumentLock = CurrentlyOpenDrawing.LockDocument()
 
-            Using db As Database = CurrentlyOpenDrawing.Database
+            Dim db As Database = CurrentlyOpenDrawing.Database
                 Using tr As Transaction = CurrentlyOpenDrawing.TransactionManager.StartTransaction
                     Using BlockTable As BlockTable = tr.GetObject(db.BlockTableId, OpenMode.ForRead)
                         For Each btrId In BlockTable
@@ -761,7 +755,6 @@ Public Module UKIESIGNER
                     End Using
                     tr.Commit()
                 End Using
-            End Using
 
 
         End Using
@@ -778,7 +771,7 @@ Public Module UKIESIGNER
         'No get it
 
 
-        Using db As Database = CurrentlyOpenDrawing.Database
+        Dim db As Database = CurrentlyOpenDrawing.Database
             Using tr As Transaction = db.TransactionManager.StartTransaction
                 Dim BT As BlockTable = tr.GetObject(db.BlockTableId, OpenMode.ForRead)
                 For Each btrId In BT
@@ -812,7 +805,6 @@ Public Module UKIESIGNER
                     Next
                 End Using
             End Using
-        End Using
     End Sub
 
 
@@ -835,10 +827,8 @@ Public Module UKIESIGNER
 
 
             End If
-            ' Runs even when the dot lookup matched, and its result replaces that one. A name
-            ' whose part before the first underscore is not in the catalogue resets the result to
-            ' Nothing. E.g. "ABC_1" looks up "ABC".
-            If BlockRecord.Name.Contains("_") Then
+            ' Runs only when the dot lookup found nothing. E.g. "ABC_1" looks up "ABC".
+            If IsNothing(SignInform) AndAlso BlockRecord.Name.Contains("_") Then
                 HunToldTarget = BlockRecord.Name.Split("_")(0)
                 SignInform = ExtractData(SchDB, HunToldTarget, BlockRecord)
             End If

@@ -42,8 +42,8 @@ Public Class UkieSignerTests
         Assert.Equal(2.0, ref.ScaleFactors.X)
         Dim att = Opened(Of AttributeReference)(ref.AttributeCollection.Cast(Of ObjectId).Single())
         Assert.Equal(("B1", "M1", 12.0, 22.0, 1.0), (att.Tag, att.TextString, att.Position.X, att.Position.Y, att.Height))
-        Assert.Equal(2, UpdateGraphicsInLastObect(doc))
-        ' The document's database lives on after the calls above dispose it.
+        Assert.Equal(1, UpdateGraphicsInLastObect(doc))
+        ' The document's database can still be used after the calls above.
         Assert.Equal(2, ModelSpace().Count)
     End Sub
 

@@ -229,13 +229,13 @@ namespace Autodesk.Consulting.Civil3D.UKIE_ExportForConstruction
                     Autodesk.Civil.DatabaseServices.Corridor corridor = acTrans.GetObject(cID, AcApDbMgd.OpenMode.ForRead) as Autodesk.Civil.DatabaseServices.Corridor;
                     Autodesk.Civil.DatabaseServices.FeatureLineCodeInfoCollection fls = corridor.FeatureLineCodeInfos;
 
-                    // For "<All Corridors>" code names from every corridor are added, so a code
-                    // shared by several corridors appears once per corridor; the site list below
-                    // removes such duplicates but this one does not.
+                    // For "<All Corridors>" code names from every corridor are added, each once
+                    // however many corridors share it.
                     if (str == "<All Corridors>")
                     {
                         foreach (Autodesk.Civil.DatabaseServices.FeatureLineCodeInfo fl in fls)
                         {
+                            if (alLayers.Contains(fl.CodeName)) { continue; }
                             lstCorridorFeatureLines.Items.Add(fl.CodeName);
                             alLayers.Add(fl.CodeName);
                         }
@@ -279,6 +279,7 @@ namespace Autodesk.Consulting.Civil3D.UKIE_ExportForConstruction
             lstSiteFeatureLines.Items.Clear();
             using (AcApDbMgd.Transaction acTrans = acDoc.TransactionManager.StartTransaction())
             {
+                List<string> NoDuplicates = new List<string>();
                 foreach (AcApDbMgd.ObjectId cID in civDoc.GetSiteIds())
                 {
                     Autodesk.Civil.DatabaseServices.Site site = acTrans.GetObject(cID, AcApDbMgd.OpenMode.ForRead) as Autodesk.Civil.DatabaseServices.Site;
@@ -286,7 +287,6 @@ namespace Autodesk.Consulting.Civil3D.UKIE_ExportForConstruction
 
                     if (str == "<All Sites>")
                     {
-                        List<string> NoDuplicates = new List<string>();
                         foreach (AcApDbMgd.ObjectId fl in fls)
                         {
                             Autodesk.Civil.DatabaseServices.FeatureLine featureLine = acTrans.GetObject(fl, AcApDbMgd.OpenMode.ForRead) as Autodesk.Civil.DatabaseServices.FeatureLine;
@@ -298,9 +298,7 @@ namespace Autodesk.Consulting.Civil3D.UKIE_ExportForConstruction
                             }
                             else
                             {
-                                // Duplicates are checked only within one site's feature lines,
-                                // since NoDuplicates is created afresh for each site; the same
-                                // name in two sites is listed twice.
+                                // NoDuplicates spans every site, so a name is listed once.
                                 if (NoDuplicates.Contains(featureLine.Name) == false)
                                 {
                                     lstSiteFeatureLines.Items.Add(featureLine.Name);
@@ -516,7 +514,12 @@ namespace Autodesk.Consulting.Civil3D.UKIE_ExportForConstruction
             }
             catch (System.Exception error)
             {
+                // Nothing was exported, so the form comes back instead of going on to a
+                // completed export.
                 MessageBox.Show(error.Message);
+                pm.Stop();
+                Show();
+                return;
             }
 
             //Join Polylines if enabled
@@ -526,12 +529,12 @@ namespace Autodesk.Consulting.Civil3D.UKIE_ExportForConstruction
             //Save to new AutoCAD drawing if enabled           
             if (chkSaveNewDrawing.Checked)
             {              
-                SaveNewAutoCADDrawing3D(polysToJoin);
+                bool saved3D = SaveNewAutoCADDrawing3D(polysToJoin);
                 if (chk2DExport.Checked) { SaveNewAutoCADDrawing2D(polysToJoin, polysToJoin2D); }
-                // The exported 3D polylines are erased from the host drawing only when saving to a
-                // new drawing; without that option they stay in the current drawing as the export
-                // result.
-                Erase3DPolylineObjects(polysToJoin); //remove exported objects from the host drawing post export
+                // The exported 3D polylines are erased from the host drawing only when the new
+                // drawing was saved; otherwise, or without that option, they stay in the current
+                // drawing as the export result.
+                if (saved3D) { Erase3DPolylineObjects(polysToJoin); } //remove exported objects from the host drawing post export
                 Erase2DPolylineObjects(polysToJoin2D); //Clean up for above
             }
             ProgressUp(ref pm, 10000);
@@ -560,8 +563,10 @@ namespace Autodesk.Consulting.Civil3D.UKIE_ExportForConstruction
             try
             {
                 double percent = 1;
-                foreach (AcDbBaseMgd.ObjectId pID in polysToJoin)
+                // A copy is walked, since joined polylines leave polysToJoin during the loop.
+                foreach (AcDbBaseMgd.ObjectId pID in polysToJoin.Cast<AcDbBaseMgd.ObjectId>().ToList())
                 {
+                    if (!polysToJoin.Contains(pID)) { continue; }
                     using (AcApMgdApp.DocumentLock Lock = acDoc.LockDocument())
                     {
                         // Dividing on each pass makes percent shrink toward zero rather than track
@@ -592,7 +597,7 @@ namespace Autodesk.Consulting.Civil3D.UKIE_ExportForConstruction
                                         using (AcDbBaseMgd.Transaction tr2 = acDoc.TransactionManager.StartTransaction())
                                         {
                                             //Join both polyA and polyB
-                                            AcDbBaseMgd.Entity iFl = (AcDbBaseMgd.Entity)tr2.GetObject(pID, AcApDbMgd.OpenMode.ForRead);
+                                            AcDbBaseMgd.Entity iFl = (AcDbBaseMgd.Entity)tr2.GetObject(pID, AcApDbMgd.OpenMode.ForWrite);
                                             iFl.JoinEntity(polyB);
 
                                             //Erase the joined polyline from the drawing
@@ -627,7 +632,7 @@ namespace Autodesk.Consulting.Civil3D.UKIE_ExportForConstruction
             }
         }
 
-        private void SaveNewAutoCADDrawing3D(AcDbBaseMgd.ObjectIdCollection polysToJoin)
+        private bool SaveNewAutoCADDrawing3D(AcDbBaseMgd.ObjectIdCollection polysToJoin)
         {
             //create the new drawing
             try
@@ -652,15 +657,17 @@ namespace Autodesk.Consulting.Civil3D.UKIE_ExportForConstruction
                     db.WblockCloneObjects(polysToJoin, newDbModelSpaceId, mapping, AcDbBaseMgd.DuplicateRecordCloning.Ignore, false); //wblock(clone) ALL the objects from the active to the new one.
 
                     // SaveAs overwrites an existing file at this path; BtnExport_Click asks for
-                    // confirmation before reaching here, and any failure here is reported but does
-                    // not stop the rest of the export.
+                    // confirmation before reaching here. Any failure here is reported and returns
+                    // false, so the exported polylines stay in the host drawing.
                     newDb.SaveAs(txtFileSave.Text, AcDbBaseMgd.DwgVersion.Current); //save the database
                 }
             }
             catch (System.Exception error)
             {
                 MessageBox.Show(error.Message + " Error occurred while creating the new drawing file!", "Error Creating Drawing", MessageBoxButtons.OK, MessageBoxIcon.Error);
+                return false;
             }
+            return true;
         }
 
         private void SaveNewAutoCADDrawing2D(AcDbBaseMgd.ObjectIdCollection polysToJoin, AcDbBaseMgd.ObjectIdCollection polysToJoin2D)
@@ -860,12 +867,11 @@ namespace Autodesk.Consulting.Civil3D.UKIE_ExportForConstruction
 
         private void BtnFileSave_Click(object sender, EventArgs e)
         {
-            // The name is cleared before showing the dialog, so cancelling leaves an empty string
-            // that overwrites both the text box and the saved name.
+            // Cancelling the dialog leaves the text box and the saved name as they were.
             saveFileDialog1.FileName = "";
             saveFileDialog1.Filter = "AutoCAD Drawing (*.dwg)|*.dwg";
             saveFileDialog1.DefaultExt = "dwg";
-            saveFileDialog1.ShowDialog();
+            if (saveFileDialog1.ShowDialog() != DialogResult.OK) { return; }
 
             txtFileSave.Text = saveFileDialog1.FileName;
 

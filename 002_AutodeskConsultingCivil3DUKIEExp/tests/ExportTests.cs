@@ -72,7 +72,7 @@ namespace Autodesk.Consulting.Civil3D.UKIE_ExportForConstruction.Tests
                 Assert.Equal(new[] { "<All Sites>", "Site 1" }, Items(C<ComboBox>(form, "cmbSites")));
                 Assert.Equal(new[] { "0", "C-EXPORT", "C-KERB", "C-TOPO" }, Items(C<ComboBox>(form, "cmbLayer")));
                 Assert.Equal("<All Corridors>", C<ComboBox>(form, "cmbCorridors").Text);
-                Assert.Equal(new[] { "Back_Curb", "Crown", "ETW", "ETW" }, Items(C<CheckedListBox>(form, "lstCorridorFeatureLines")));
+                Assert.Equal(new[] { "Back_Curb", "Crown", "ETW" }, Items(C<CheckedListBox>(form, "lstCorridorFeatureLines")));
                 // the unnamed site feature line is hidden
                 Assert.Equal(new[] { "Kerb A", "Kerb B", "Pond" }, Items(C<CheckedListBox>(form, "lstSiteFeatureLines")));
                 Assert.False(C<ComboBox>(form, "cmbLayer").Enabled);
@@ -189,12 +189,17 @@ namespace Autodesk.Consulting.Civil3D.UKIE_ExportForConstruction.Tests
                 Assert.True(form.Visible);
                 C<TextBox>(form, "txtFileSave").Text = existing;
                 C<Button>(form, "btnExport").PerformClick();
+                Assert.Empty(Polylines(Application.DocumentManager.MdiActiveDocument.Database));
+                // A drawing that cannot be saved keeps the export in the current drawing.
+                C<TextBox>(form, "txtFileSave").Text = Path.Combine(folder, "missing", "new.dwg");
+                C<Button>(form, "btnExport").PerformClick();
             });
 
             Assert.Equal("Specify name and location for the new drawing.", driver.Messages[0]);
             Assert.Contains("already exists", driver.Messages[1]);
+            Assert.Contains("Error occurred while creating the new drawing file!", driver.Messages[2]);
             Assert.Equal("keep", File.ReadAllText(existing));
-            Assert.Empty(Polylines(Application.DocumentManager.MdiActiveDocument.Database));
+            Assert.Equal(2, Polylines(Application.DocumentManager.MdiActiveDocument.Database).Count);
         }
 
         [Fact]
@@ -245,7 +250,8 @@ namespace Autodesk.Consulting.Civil3D.UKIE_ExportForConstruction.Tests
             using (var tr = db.TransactionManager.StartTransaction())
             {
                 var ms = (BlockTableRecord)tr.GetObject(SymbolUtilityServices.GetBlockModelSpaceId(db), OpenMode.ForWrite);
-                foreach (var (layer, x0, x1) in new[] { ("C-TOPO", 10, 20), ("C-KERB", 0, 10), ("C-KERB", 20, 30), ("C-KERB", 10, 20), ("C-KERB", 30, 40) })
+                foreach (var (layer, x0, x1) in new[] { ("C-TOPO", 10, 20), ("C-KERB", 0, 10), ("C-KERB", 20, 30), ("C-KERB", 10, 20), ("C-KERB", 30, 40),
+                    ("C-EXPORT", 10, 20), ("C-EXPORT", 30, 40), ("C-EXPORT", 20, 30), ("C-EXPORT", 50, 60), ("C-EXPORT", 40, 50) })
                 {
                     var points = new Autodesk.AutoCAD.Geometry.Point3dCollection { new Autodesk.AutoCAD.Geometry.Point3d(x0, 0, 0), new Autodesk.AutoCAD.Geometry.Point3d(x1, 0, 0) };
                     var pline = new Polyline3d(Poly3dType.SimplePoly, points, false);
@@ -259,8 +265,8 @@ namespace Autodesk.Consulting.Civil3D.UKIE_ExportForConstruction.Tests
                 .Invoke(form, new object[] { polys, new ObjectIdCollection(), new ObjectIdCollection() }));
 
             var result = Polylines(db).Select(p => (p.Layer, p.Points.Count, p.Points.Min(v => v.Item1), p.Points.Max(v => v.Item1))).OrderBy(p => p.Layer).ToList();
-            Assert.Equal(new[] { ("C-KERB", 5, 0.0, 40.0), ("C-TOPO", 2, 10.0, 20.0) }, result);
-            Assert.Equal(2, polys.Count);
+            Assert.Equal(new[] { ("C-EXPORT", 6, 10.0, 60.0), ("C-KERB", 5, 0.0, 40.0), ("C-TOPO", 2, 10.0, 20.0) }, result);
+            Assert.Equal(3, polys.Count);
         }
     }
 }

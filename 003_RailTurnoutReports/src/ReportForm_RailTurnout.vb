@@ -253,8 +253,9 @@ Public Class ReportForm_RailTurnout
         If ReportingCollection Is Nothing Or oHtmlWriter Is Nothing Then Exit Sub
 
         ' SubItems(0).Tag holds the Turnout object stored by ButtonAdd. Cells 2 to 5 hold the
-        ' alignments and profiles in the same layout.
-        Dim Turnoutname As Turnout = TryCast(ReportingCollection.SubItems(0).Tag, Turnout)
+        ' alignments and profiles in the same layout. Each is opened again in the report's
+        ' transaction.
+        Dim Turnoutname As Turnout = TryCast(Reopened(ReportingCollection.SubItems(0).Tag), Turnout)
 
 
         oHtmlWriter.RenderHr()
@@ -346,7 +347,7 @@ Public Class ReportForm_RailTurnout
                 oHtmlWriter.RenderTd(FormatCoordSettings(ptLocation.X), False, "left", Nothing, Nothing, Nothing, Nothing, Nothing)
                 oHtmlWriter.RenderTd(FormatCoordSettings(ptLocation.Y), False, "left", Nothing, Nothing, Nothing, Nothing, Nothing)
 
-                Dim oMainAlign As Alignment = TryCast(ReportingCollection.SubItems(2).Tag, Alignment)
+                Dim oMainAlign As Alignment = TryCast(Reopened(ReportingCollection.SubItems(2).Tag), Alignment)
                 Dim sStation As String = "---"
                 Dim bOffsetError As Boolean = False
                 Try
@@ -366,7 +367,7 @@ Public Class ReportForm_RailTurnout
                 Catch
                 End Try
 
-                Dim oDivAlign As Alignment = TryCast(ReportingCollection.SubItems(4).Tag, Alignment)
+                Dim oDivAlign As Alignment = TryCast(Reopened(ReportingCollection.SubItems(4).Tag), Alignment)
                 Dim sDivStation As String = "---"
 
                 Try
@@ -399,7 +400,7 @@ Public Class ReportForm_RailTurnout
                 ' The elevation uses the station found on the same alignment. The profile comes
                 ' from the sub-item tag set when the row was added.
                 If Not (Double.IsNaN(dMainStation)) And ReportingCollection.SubItems(3).Text <> "None" Then
-                    Dim profSec As Profile = TryCast(ReportingCollection.SubItems(3).Tag, Profile)
+                    Dim profSec As Profile = TryCast(Reopened(ReportingCollection.SubItems(3).Tag), Profile)
                     ElevationPartOfMainStr = " (" & FormatElevSettings(profSec.ElevationAt(dMainStation)) & ")"
                 End If
                 oHtmlWriter.RenderTd(sStation & ElevationPartOfMainStr, False, "left", Nothing, Nothing, Nothing, Nothing, Nothing)
@@ -410,7 +411,7 @@ Public Class ReportForm_RailTurnout
                     ElevationPartOfDivStr = ""
                 End If
                 If Not (Double.IsNaN(dDivStation)) And ReportingCollection.SubItems(5).Text <> "None" Then
-                    Dim profSec As Profile = TryCast(ReportingCollection.SubItems(5).Tag, Profile)
+                    Dim profSec As Profile = TryCast(Reopened(ReportingCollection.SubItems(5).Tag), Profile)
                     ElevationPartOfDivStr = " (" & FormatElevSettings(profSec.ElevationAt(dDivStation)) & ")"
                 End If
                 oHtmlWriter.RenderTd(sDivStation & ElevationPartOfDivStr, False, "left", Nothing, Nothing, Nothing, Nothing, Nothing)
@@ -424,6 +425,15 @@ Public Class ReportForm_RailTurnout
 
 
     End Sub
+
+    ''' <summary>
+    ''' Opens a drawing object kept in a Tag again in the running transaction, since the one that
+    ''' read it has ended. Nothing stays Nothing.
+    ''' </summary>
+    Private Function Reopened(Tagged As DBObject) As DBObject
+        If Tagged Is Nothing Then Return Nothing
+        Return Tagged.ObjectId.GetObject(OpenMode.ForRead)
+    End Function
 #End Region
 
 
@@ -461,7 +471,7 @@ Public Class ReportForm_RailTurnout
         End If
 
         ' Show the progressbar and get the maximum number of steps required
-        ctlProgressBar.ProgressBegin(ListViewCriticals.CheckedItems.Count * ListViewToProcess.Items.Count)
+        ctlProgressBar.ProgressBegin(ListViewToProcess.Items.Count)
 
         ' Gets a file for the Html report
         Dim sHtmlFile As String = ReportConverter.GetRandomTempHtmlPath
@@ -504,12 +514,15 @@ Public Class ReportForm_RailTurnout
         ' Write date
         oHtmlWriter.RenderDateInfo()
 
-        ' Iterate through all turnouts & write the report details
-        For Each lviSec As System.Windows.Forms.ListViewItem In ListViewToProcess.Items
-            ' Turnouts are written in list order, which the turnout move buttons change.
-            AppendReport(lviSec, oHtmlWriter)
-            ctlProgressBar.PerformStep()
-        Next
+        ' Iterate through all turnouts & write the report details, in one transaction that
+        ' the drawing objects are read in
+        Using tr As Transaction = Autodesk.AutoCAD.ApplicationServices.Core.Application.DocumentManager.MdiActiveDocument.Database.TransactionManager.StartTransaction
+            For Each lviSec As System.Windows.Forms.ListViewItem In ListViewToProcess.Items
+                ' Turnouts are written in list order, which the turnout move buttons change.
+                AppendReport(lviSec, oHtmlWriter)
+                ctlProgressBar.PerformStep()
+            Next
+        End Using
 
         oHtmlWriter.BodyEnd()
         oHtmlWriter.HtmlEnd()
@@ -882,7 +895,10 @@ Public Class ReportForm_RailTurnout
             ' and stores it in this combo's Tag. "None" or an unmatched name leaves the Tag
             ' Nothing.
             If Not (TextBoxDiverted.Tag = Nothing) Then
-                Dim profIds As ObjectIdCollection = TextBoxDiverted.Tag.GetProfileIds
+                Dim profIds As ObjectIdCollection
+                Using reading As Transaction = Autodesk.AutoCAD.ApplicationServices.Core.Application.DocumentManager.MdiActiveDocument.Database.TransactionManager.StartTransaction
+                    profIds = CType(Reopened(TextBoxDiverted.Tag), Alignment).GetProfileIds
+                End Using
                 ComboBoxDivertedProfile.Tag = Nothing
                 If (profIds.Count > 0) Then
                     Dim tr As Transaction
@@ -910,7 +926,10 @@ Public Class ReportForm_RailTurnout
             ' This resolves the mainline profile the same way as the diverted one, from
             ' TextBoxMainLine.Tag.
             If Not (TextBoxMainLine.Tag = Nothing) Then
-                Dim profIds As ObjectIdCollection = TextBoxMainLine.Tag.GetProfileIds
+                Dim profIds As ObjectIdCollection
+                Using reading As Transaction = Autodesk.AutoCAD.ApplicationServices.Core.Application.DocumentManager.MdiActiveDocument.Database.TransactionManager.StartTransaction
+                    profIds = CType(Reopened(TextBoxMainLine.Tag), Alignment).GetProfileIds
+                End Using
                 ComboBoxMainLineProfile.Tag = Nothing
                 If (profIds.Count > 0) Then
                     Dim tr As Transaction

@@ -118,6 +118,8 @@ Public Class TurnoutReportTests
 
         Dim models = Text.RegularExpressions.Regex.Matches(File.ReadAllText(html), "UK Rail:([^)]*)").Cast(Of Text.RegularExpressions.Match).Select(Function(m) m.Groups(1).Value)
         Assert.Equal({"UIC60-500-1:12", "UIC60-300-1:9"}, models)
+        ' the profile chosen by hand gives the elevations
+        Assert.Contains("0+050.00 (99.00)", File.ReadAllText(html))
     End Sub
 
     <Fact>

@@ -176,11 +176,12 @@ namespace Autodesk.Civil.DatabaseServices
         private List<Point3d> points = new List<Point3d>();
         private double start;
 
-        public ObjectIdCollection GetProfileIds() => Ids.Of(Live.Where(id => db.Find(id.Handle) is Profile));
+        public ObjectIdCollection GetProfileIds() { CheckReadEnabled(); return Ids.Of(Live.Where(id => db.Find(id.Handle) is Profile)); }
 
         /// <summary>Station and offset (right positive) of the nearest perpendicular foot; throws when none falls on the alignment.</summary>
         public void StationOffset(double easting, double northing, ref double station, ref double offset)
         {
+            CheckReadEnabled();
             double along = start, best = double.MaxValue;
             bool found = false;
             for (int i = 0; i + 1 < points.Count; i++)
@@ -203,6 +204,7 @@ namespace Autodesk.Civil.DatabaseServices
 
         public string GetStationStringWithEquations(double rawStation)
         {
+            CheckReadEnabled();
             var hundredths = (long)Math.Round(rawStation * 100);
             return (hundredths / 100000) + "+" + (hundredths % 100000 / 100.0).ToString("000.00", CultureInfo.InvariantCulture);
         }
@@ -224,6 +226,7 @@ namespace Autodesk.Civil.DatabaseServices
 
         public double ElevationAt(double station)
         {
+            CheckReadEnabled();
             for (int i = 0; i + 1 < pvis.Count; i++)
                 if (station >= pvis[i].X - 1e-9 && station <= pvis[i + 1].X + 1e-9)
                     return pvis[i].Y + (pvis[i + 1].Y - pvis[i].Y) * (station - pvis[i].X) / (pvis[i + 1].X - pvis[i].X);
@@ -248,16 +251,18 @@ namespace Autodesk.Civil.DatabaseServices
     public sealed class Turnout : Entity
     {
         private XElement data = new XElement("t");
+        /// <summary>What the turnout holds, read while it is open.</summary>
+        private XElement Data { get { CheckReadEnabled(); return data; } }
 
         public static ObjectIdCollection GetAllTurnoutIds(Database database) => Ids.Of(database.All<Turnout>().Select(t => t.ObjectId));
 
-        public string TurnoutModelName => (string)data.Attribute("model");
-        public string CatalogName => (string)data.Attribute("catalog");
-        public TurnoutSideType TurnoutSide => (TurnoutSideType)Enum.Parse(typeof(TurnoutSideType), (string)data.Attribute("side"));
-        public TurnoutDirectionType TurnoutDirection => (TurnoutDirectionType)Enum.Parse(typeof(TurnoutDirectionType), (string)data.Attribute("direction"));
-        public ObjectId MainAlignmentId => new ObjectId(db, Convert.ToInt64((string)data.Attribute("main"), 16));
+        public string TurnoutModelName => (string)Data.Attribute("model");
+        public string CatalogName => (string)Data.Attribute("catalog");
+        public TurnoutSideType TurnoutSide => (TurnoutSideType)Enum.Parse(typeof(TurnoutSideType), (string)Data.Attribute("side"));
+        public TurnoutDirectionType TurnoutDirection => (TurnoutDirectionType)Enum.Parse(typeof(TurnoutDirectionType), (string)Data.Attribute("direction"));
+        public ObjectId MainAlignmentId => new ObjectId(db, Convert.ToInt64((string)Data.Attribute("main"), 16));
 
-        public ObjectId GetDivertedAlignmentId(string entryName) { Entry(entryName); return new ObjectId(db, Convert.ToInt64((string)data.Attribute("diverted"), 16)); }
+        public ObjectId GetDivertedAlignmentId(string entryName) { Entry(entryName); return new ObjectId(db, Convert.ToInt64((string)Data.Attribute("diverted"), 16)); }
         public IList<string> GetCriticalPoints(string entryName) => Entry(entryName).Select(p => (string)p.Attribute("name")).ToList();
         public TurnoutCriticalPointType GetCriticalPointType(string entryName, string criticalPointName) => (TurnoutCriticalPointType)(int)Point(entryName, criticalPointName).Attribute("type");
 
@@ -267,17 +272,17 @@ namespace Autodesk.Civil.DatabaseServices
             return new Point2d(Number(p, "x"), Number(p, "y"));
         }
 
-        public string[] GetCustomParameters() => data.Elements("Parameter").Select(p => (string)p.Attribute("name")).ToArray();
+        public string[] GetCustomParameters() => Data.Elements("Parameter").Select(p => (string)p.Attribute("name")).ToArray();
         /// <summary>A numeric value comes back as a Double, any other as its text.</summary>
         public object GetCustomParameterValue(string parameterName)
         {
-            var text = (string)data.Elements("Parameter").FirstOrDefault(p => (string)p.Attribute("name") == parameterName)?.Attribute("value")
+            var text = (string)Data.Elements("Parameter").FirstOrDefault(p => (string)p.Attribute("name") == parameterName)?.Attribute("value")
                        ?? throw new ArgumentException("No parameter " + parameterName);
             return double.TryParse(text, NumberStyles.Float, CultureInfo.InvariantCulture, out var number) ? (object)number : text;
         }
 
         private IEnumerable<XElement> Entry(string entryName)
-            => entryName == "default" ? data.Elements("Point") : throw new ArgumentException("No entry " + entryName);
+            => entryName == "default" ? Data.Elements("Point") : throw new ArgumentException("No entry " + entryName);
 
         private XElement Point(string entryName, string name)
             => Entry(entryName).FirstOrDefault(p => (string)p.Attribute("name") == name) ?? throw new ArgumentException("No critical point " + name);

@@ -1,7 +1,8 @@
 // Stand-in for the CAD host's Autodesk.AutoCAD.DatabaseServices core: a plain in-memory drawing
 // with object ids, owners, symbol tables and transactions. A transaction remembers the state of
 // every object it opens; Commit keeps the changes, and a transaction disposed without Commit puts
-// the opened objects back and removes the objects created under it.
+// the opened objects back and removes the objects created under it. An object stays open, for read
+// or for write, until the outermost transaction ends; the members that need it open check that.
 using System;
 using System.Collections;
 using System.Collections.Generic;
@@ -70,7 +71,7 @@ namespace Autodesk.AutoCAD.DatabaseServices
     {
         internal Database db;
         internal long handle, owner, extensionDictionary;
-        internal bool erased;
+        internal bool erased, readEnabled, writeEnabled;
         internal List<ObjectId> children = new List<ObjectId>();
 
         public ObjectId ObjectId => db == null ? ObjectId.Null : new ObjectId(db, handle);
@@ -81,7 +82,9 @@ namespace Autodesk.AutoCAD.DatabaseServices
 
         public void Erase() => Erase(true);
         public void Erase(bool erasing) { Touch(); erased = erasing; }
-        public void UpgradeOpen() { Touch(); }
+        public void UpgradeOpen() { Touch(); writeEnabled = true; }
+        internal void CheckReadEnabled() { if (!readEnabled) throw new InvalidOperationException("eNotOpenForRead"); }
+        internal void CheckWriteEnabled() { if (!writeEnabled) throw new InvalidOperationException("eNotOpenForWrite"); }
 
         internal void Touch() { db?.TransactionManager.TopTransaction?.Track(this); }
 
@@ -154,6 +157,8 @@ namespace Autodesk.AutoCAD.DatabaseServices
             var o = id.Database?.Find(id.Handle) ?? throw new InvalidOperationException("eNullObjectId");
             if (o.erased && !openErased) throw new InvalidOperationException("eWasErased");
             Track(o);
+            o.readEnabled = true;
+            if (mode == OpenMode.ForWrite) o.writeEnabled = true;
             return o;
         }
 
@@ -176,6 +181,7 @@ namespace Autodesk.AutoCAD.DatabaseServices
                     if (!Parent.mementos.ContainsKey(pair.Key)) Parent.mementos[pair.Key] = pair.Value;
                 Parent.created.AddRange(created);
             }
+            else foreach (var o in mementos.Keys) o.readEnabled = o.writeEnabled = false;
             manager.End(this);
         }
 
@@ -215,11 +221,13 @@ namespace Autodesk.AutoCAD.DatabaseServices
 
         public Database(bool buildDefaultDrawing, bool noDocument)
         {
-            TransactionManager = new TransactionManager();
+            transactionManager = new TransactionManager();
             if (buildDefaultDrawing) BuildDefaultDrawing();
         }
 
-        public TransactionManager TransactionManager { get; }
+        private readonly TransactionManager transactionManager;
+        /// <summary>A disposed database, such as a document's that a caller disposed, can no longer be used.</summary>
+        public TransactionManager TransactionManager => IsDisposed ? throw new ObjectDisposedException("Database") : transactionManager;
         public string Filename { get; private set; } = "";
 
         public ObjectId BlockTableId => IdOf<BlockTable>();

@@ -321,6 +321,7 @@ namespace Autodesk.AutoCAD.DatabaseServices
             else if (mine.First().IsEqualTo(other.Last())) joined = other.Concat(mine.Skip(1)).ToList();
             else if (mine.First().IsEqualTo(other.First())) joined = Enumerable.Reverse(other).Concat(mine.Skip(1)).ToList();
             else throw new InvalidOperationException("eNotApplicable: the polylines share no end point");
+            CheckWriteEnabled();
             Touch();
             foreach (var id in Live) db.Find(id.Handle).Erase();
             foreach (var p in joined) AppendVertex(new PolylineVertex3d(p));
