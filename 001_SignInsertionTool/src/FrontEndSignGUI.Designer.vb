@@ -50,8 +50,8 @@ Partial Class FrontEndSignGUI
         Me.Label5 = New System.Windows.Forms.Label()
         Me.Label1 = New System.Windows.Forms.Label()
         Me.GroupBox3 = New System.Windows.Forms.GroupBox()
-        Me.Button1 = New System.Windows.Forms.Button()
-        Me.Button2 = New System.Windows.Forms.Button()
+        Me.ButtonPreviewImages = New System.Windows.Forms.Button()
+        Me.ButtonAddTextStyles = New System.Windows.Forms.Button()
         CType(Me.PictureBoxBlockThumbNail, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.GroupBox1.SuspendLayout()
         Me.GroupBox2.SuspendLayout()
@@ -308,31 +308,31 @@ Partial Class FrontEndSignGUI
         Me.GroupBox3.TabStop = False
         Me.GroupBox3.Text = "Available Signs"
         '
-        'Button1
+        'ButtonPreviewImages
         '
-        Me.Button1.Location = New System.Drawing.Point(148, 456)
-        Me.Button1.Name = "Button1"
-        Me.Button1.Size = New System.Drawing.Size(220, 24)
-        Me.Button1.TabIndex = 18
-        Me.Button1.Text = "Preview Images from SignInfo"
-        Me.Button1.UseVisualStyleBackColor = True
+        Me.ButtonPreviewImages.Location = New System.Drawing.Point(148, 456)
+        Me.ButtonPreviewImages.Name = "ButtonPreviewImages"
+        Me.ButtonPreviewImages.Size = New System.Drawing.Size(220, 24)
+        Me.ButtonPreviewImages.TabIndex = 18
+        Me.ButtonPreviewImages.Text = "Preview Images from SignInfo"
+        Me.ButtonPreviewImages.UseVisualStyleBackColor = True
         '
-        'Button2
+        'ButtonAddTextStyles
         '
-        Me.Button2.Location = New System.Drawing.Point(493, 501)
-        Me.Button2.Name = "Button2"
-        Me.Button2.Size = New System.Drawing.Size(75, 23)
-        Me.Button2.TabIndex = 19
-        Me.Button2.Text = "Button2"
-        Me.Button2.UseVisualStyleBackColor = True
+        Me.ButtonAddTextStyles.Location = New System.Drawing.Point(493, 501)
+        Me.ButtonAddTextStyles.Name = "ButtonAddTextStyles"
+        Me.ButtonAddTextStyles.Size = New System.Drawing.Size(75, 23)
+        Me.ButtonAddTextStyles.TabIndex = 19
+        Me.ButtonAddTextStyles.Text = "Button2"
+        Me.ButtonAddTextStyles.UseVisualStyleBackColor = True
         '
         'FrontEndSignGUI
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.ClientSize = New System.Drawing.Size(748, 401)
-        Me.Controls.Add(Me.Button2)
-        Me.Controls.Add(Me.Button1)
+        Me.Controls.Add(Me.ButtonAddTextStyles)
+        Me.Controls.Add(Me.ButtonPreviewImages)
         Me.Controls.Add(Me.GroupBox3)
         Me.Controls.Add(Me.GroupBox2)
         Me.Controls.Add(Me.GroupBox1)
@@ -378,7 +378,7 @@ Partial Class FrontEndSignGUI
     Friend WithEvents Label5 As Label
     Friend WithEvents Label1 As Label
     Friend WithEvents TrackBarSliderSize As TrackBar
-    Friend WithEvents Button1 As Button
+    Friend WithEvents ButtonPreviewImages As Button
     Friend WithEvents TextBoxManual As TextBox
-    Friend WithEvents Button2 As Button
+    Friend WithEvents ButtonAddTextStyles As Button
 End Class

@@ -43,7 +43,7 @@ Public Class FrontEndSignGUI
             ListOfSchedules.Add(fi.Name)
             ' This drops the 5-character "BASE-" prefix and the 4-character ".dwg" extension. For
             ' example, "BASE-Sch1.dwg" (13 characters) gives Mid(…, 6, 4) = "Sch1".
-            Dim TmpString As String = Mid(fi.Name, 6, Len(fi.Name) - 9)
+            Dim ScheduleName As String = Mid(fi.Name, 6, Len(fi.Name) - 9)
             ' The listing text file sits beside the drawing and shares its name. Dropping the last
             ' three characters ("dwg") and appending "txt" gives its path.
             Dim sign_rng As List(Of SignInfo) = GenerateDBTxt(Strings.Left(fi.FullName, Len(fi.FullName) - 3) & "txt")
@@ -54,19 +54,19 @@ Public Class FrontEndSignGUI
                     ComboBoxShape.Items.Add(sign.Shape)
                 End If
             Next
-            ComboBoxSCHEDULES.Items.Add(TmpString)
+            ComboBoxSCHEDULES.Items.Add(ScheduleName)
             Using db As New Database(False, False)
                 db.ReadDwgFile(fi.FullName, IO.FileShare.Read, True, "")
-                Using BlkData As Transaction = db.TransactionManager.StartTransaction
-                    Using btr As BlockTable = BlkData.GetObject(db.BlockTableId, OpenMode.ForRead)
-                        For Each objId In CType(btr, SymbolTable)
-                            Using blktrd As BlockTableRecord = BlkData.GetObject(objId, OpenMode.ForRead)
+                Using tr As Transaction = db.TransactionManager.StartTransaction
+                    Using BT As BlockTable = tr.GetObject(db.BlockTableId, OpenMode.ForRead)
+                        For Each objId In BT
+                            Using btr As BlockTableRecord = tr.GetObject(objId, OpenMode.ForRead)
                                 ' Names starting with "*" are AutoCAD's anonymous and layout
                                 ' blocks, not library signs.
-                                If Strings.Left(blktrd.Name, 1) = "*" Then
+                                If Strings.Left(btr.Name, 1) = "*" Then
                                     Continue For
                                 End If
-                                Dim aSignInfo As SignInfo = CompileData(sign_rng, blktrd)
+                                Dim aSignInfo As SignInfo = CompileData(sign_rng, btr)
                                 ' Blocks for which CompileData returns Nothing are left out of the
                                 ' listing.
                                 If IsNothing(aSignInfo) Then
@@ -88,11 +88,11 @@ Public Class FrontEndSignGUI
         Dim FiRemoteBase As FileInfo = di.GetFiles("DIRECTIONALBASE*.dwg")(0) 'There should be only one remote file - so will just take the first
         Using db As New Database(False, False)
             db.ReadDwgFile(FiRemoteBase.FullName, IO.FileShare.Read, True, "")
-            Using BlkData As Transaction = db.TransactionManager.StartTransaction
-                Using btr As BlockTable = BlkData.GetObject(db.BlockTableId, OpenMode.ForRead)
-                    For Each objId In CType(btr, SymbolTable)
-                        Using blktrd As BlockTableRecord = BlkData.GetObject(objId, OpenMode.ForRead)
-                            Dim SignName As String = blktrd.Name
+            Using tr As Transaction = db.TransactionManager.StartTransaction
+                Using BT As BlockTable = tr.GetObject(db.BlockTableId, OpenMode.ForRead)
+                    For Each objId In BT
+                        Using btr As BlockTableRecord = tr.GetObject(objId, OpenMode.ForRead)
+                            Dim SignName As String = btr.Name
                             If Strings.Left(SignName, 1) = "*" Then
                                 Continue For
                             End If
@@ -121,13 +121,12 @@ Public Class FrontEndSignGUI
                                 sizes.Add(dirstyle.MaxXHeight)
                                 ' One entry is added per block for each style that can be sized,
                                 ' so the same block appears once for each style.
-                                Dim ainfo As New SignInfo (Partname,
+                                Dim ainfo As New SignInfo (PartName,
                                                            SignName,
-                                                           blktrd.Comments & " (" & dirstyle.Name & ")",
+                                                           btr.Comments & " (" & dirstyle.Name & ")",
                                                            sizes, "sw", "Directional", FiRemoteBase.FullName, 1, Nothing,
-                                                           blktrd.BlockScaling = BlockScaling.Uniform, dirstyle.Name)
+                                                           btr.BlockScaling = BlockScaling.Uniform, dirstyle.Name)
                                 FullPartsListing.Add(ainfo)
-                                Dim lvi As New ListViewItem
                             Next
                         End Using
                     Next
@@ -150,8 +149,7 @@ Public Class FrontEndSignGUI
             Dim index As String = ListViewBlocks.SelectedItems(0).SubItems(2).Text
             Dim sizes As List(Of String)
             Dim typ As String
-            Dim TmpSignInfo As SignInfo = CType(FullPartsListing(index),
-                SignInfo)
+            Dim TmpSignInfo As SignInfo = FullPartsListing(index)
 
             sizes = CType(TmpSignInfo.Sizes, List(Of String))
                 typ = TmpSignInfo.Type
@@ -225,31 +223,30 @@ Public Class FrontEndSignGUI
     End Function
 
 
-    Private Sub Button2_Click(sender As Object, e As EventArgs)
+    Private Sub PreviewImagesFromBaseFiles(sender As Object, e As EventArgs)
 
 
         Dim di As New DirectoryInfo(BaseDirectory)
         Dim aryFi As FileInfo() = di.GetFiles("BASE*.dwg")
 
         For Each fi As FileInfo In aryFi
-            Dim TmpString As String = Mid(fi.Name, 6, Len(fi.Name) - 9)
             Dim sign_rng As List(Of SignInfo) = GenerateDBTxt(Strings.Left(fi.FullName, Len(fi.FullName) - 3) & "txt")
             Using db As New Database(False, False)
                 db.ReadDwgFile(fi.FullName, IO.FileShare.Read, True, "")
-                Using BlkData As Transaction = db.TransactionManager.StartTransaction
-                    Dim btr As BlockTable = BlkData.GetObject(db.BlockTableId, OpenMode.ForRead)
-                    For Each objId In CType(btr, SymbolTable)
-                        Dim blkTrd As BlockTableRecord = BlkData.GetObject(objId, OpenMode.ForRead)
-                        Dim blockname As String = blkTrd.Name
+                Using tr As Transaction = db.TransactionManager.StartTransaction
+                    Dim BT As BlockTable = tr.GetObject(db.BlockTableId, OpenMode.ForRead)
+                    For Each objId In BT
+                        Dim btr As BlockTableRecord = tr.GetObject(objId, OpenMode.ForRead)
+                        Dim blockname As String = btr.Name
                         If Strings.Left(blockname, 1) = "*" Then
                             Continue For
                         End If
-                        Dim aSignInfo As SignInfo = CompileData(sign_rng, blkTrd)
+                        Dim aSignInfo As SignInfo = CompileData(sign_rng, btr)
                         If IsNothing(aSignInfo) Then
                             Continue For
                         End If
                         Dim newBitMap As BitmapSource =
-                                CMLContentSearchPreviews.GetBlockTRThumbnail(blkTrd)
+                                CMLContentSearchPreviews.GetBlockTRThumbnail(btr)
                         Dim imageout As Image = ImageSourcetoGDI(newBitMap)
                         Dim filename As String = ImageLocation + "\" + blockname + ".bmp"
                         If File.Exists(filename) Then
@@ -417,7 +414,7 @@ Public Class FrontEndSignGUI
                    Shape = "Variable Plate" Then
                     ' For directional signs, "Variable Plate" means part ids containing "-G-"
                     ' rather than a shape name.
-                    MatShape = Sign.partId.ToString.Contains(("-G-"))
+                    MatShape = Sign.PartId.ToString.Contains(("-G-"))
                 Else
                     MatShape = (Sign.Shape.toupper() = Shape.ToUpper)
                 End If
@@ -425,12 +422,12 @@ Public Class FrontEndSignGUI
             Dim MatFree As Boolean = True
             If FreeSearch <> "" Then
                 MatFree = (Sign.Description.ToUpper.Contains(FreeSearch.ToUpper) Or
-                           Sign.partId().toupper.contains(FreeSearch.ToUpper))
+                           Sign.PartId().toupper.contains(FreeSearch.ToUpper))
             End If
             If MatSched And MatShape And MatFree Then
                 Dim lvi As New ListViewItem
                 Dim index = FullPartsListing.IndexOf(Sign)
-                lvi.Text = Sign.Partid
+                lvi.Text = Sign.PartId
                 lvi.SubItems.Add(Sign.Description)
                 lvi.SubItems.Add(CType(index, String))
                 ListViewBlocks.Items.Add(lvi)
@@ -491,7 +488,7 @@ Public Class FrontEndSignGUI
         TextBoxManual.Text = ComboBoxSize.Text
     End Sub
 
-    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
+    Private Sub ButtonPreviewImages_Click(sender As Object, e As EventArgs) Handles ButtonPreviewImages.Click
         MsgBox("This may take a while")
 
 
@@ -513,19 +510,19 @@ Public Class FrontEndSignGUI
         MsgBox("Inserted all blocks. will now created images")
         Using tr As Transaction = doc.TransactionManager.StartTransaction()
             Dim db As Database = doc.Database
-                Using btr As BlockTable = tr.GetObject(db.BlockTableId, OpenMode.ForRead)
-                    For Each objId In CType(btr, SymbolTable)
-                        Using btrd As BlockTableRecord = tr.GetObject(objId, OpenMode.ForRead)
-                            Dim BlkName = btrd.Name
+                Using BT As BlockTable = tr.GetObject(db.BlockTableId, OpenMode.ForRead)
+                    For Each objId In BT
+                        Using btr As BlockTableRecord = tr.GetObject(objId, OpenMode.ForRead)
+                            Dim BlkName = btr.Name
                             If Strings.Left(BlkName, 1) = "*" Then Continue For
                             For Each partInfo As SignInfo In FullPartsListing
                                 ' Only block definitions whose name equals a part id exactly get
                                 ' an image. Any existing file of that name is replaced.
                                 If BlkName = partInfo.PartId Then
                                     Dim newBitMap As BitmapSource =
-                                    CMLContentSearchPreviews.GetBlockTRThumbnail(btrd)
+                                    CMLContentSearchPreviews.GetBlockTRThumbnail(btr)
                                     Dim imageout As Image = ImageSourcetoGDI(newBitMap)
-                                    Dim filename As String = ImageLocation & "\" & blkName & ".bmp"
+                                    Dim filename As String = ImageLocation & "\" & BlkName & ".bmp"
                                     If File.Exists(filename) Then
                                         File.Delete(filename)
                                     End If
@@ -553,7 +550,7 @@ Public Class FrontEndSignGUI
         TextBoxManual.Enabled = True
     End Sub
 
-    Private Sub Button2_Click_1(sender As Object, e As EventArgs) Handles Button2.Click
+    Private Sub ButtonAddTextStyles_Click(sender As Object, e As EventArgs) Handles ButtonAddTextStyles.Click
         CheckTransportStyles(Core.Application.DocumentManager.MdiActiveDocument)
     End Sub
 

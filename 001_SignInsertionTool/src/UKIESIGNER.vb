@@ -105,8 +105,7 @@ Public Module UKIESIGNER
                 Next
                 ' The container drawing is the catalogue path with its last three characters
                 ' replaced, e.g. "Catalogue.txt" becomes "Catalogue.dwg".
-                Dim newa As New SignInfo(LineData(0), Nothing, Nothing, MySizes, LineData(2), LineData(1), Strings.Left(SchTEXTName, Strings.Len(SchTEXTName) - 3) & "dwg", LineData(3), Nothing, False, Nothing)
-                SchDB.Add(newa)
+                SchDB.Add(New SignInfo(LineData(0), Nothing, Nothing, MySizes, LineData(2), LineData(1), Strings.Left(SchTEXTName, Strings.Len(SchTEXTName) - 3) & "dwg", LineData(3), Nothing, False, Nothing))
             End While
         End Using
         Return SchDB
@@ -154,8 +153,7 @@ Public Module UKIESIGNER
                     ' Copying into a new Bitmap detaches the image from the stream, which closes
                     ' on return with the image read from it. A bitmap read straight from a stream
                     ' needs that stream to stay open.
-                    Dim MyImage As New Bitmap(StreamImage)
-                    Return MyImage
+                    Return New Bitmap(StreamImage)
                 End Using
             End If
         Next
@@ -193,9 +191,9 @@ Public Module UKIESIGNER
     Public Function DirectionalBlockName(SignInformation As SignInfo, DirectionalStyles As List(Of DirectionalStyle)) As String
         Dim NewBlockName As String = Nothing
         If SignInformation.PartId = SignInformation.BaseBlockName Then
-            Dim MySubString = Strings.Split(SignInformation.PartId, "-")
+            Dim PartIdParts = Strings.Split(SignInformation.PartId, "-")
 
-            NewBlockName = "DS" & DirectionalStyles(DirectionalStyles.FindIndex(Function(item) item.Name = SignInformation.DirectionalStyle)).Index & "-" & MySubString(2) & "-" & MySubString(3)
+            NewBlockName = "DS" & DirectionalStyles(DirectionalStyles.FindIndex(Function(item) item.Name = SignInformation.DirectionalStyle)).Index & "-" & PartIdParts(2) & "-" & PartIdParts(3)
         Else
             NewBlockName = SignInformation.PartId
         End If
@@ -604,10 +602,10 @@ Public Module UKIESIGNER
                                     End Using
                                 Next
                                 If btr.IsDynamicBlock Then
-                                    Dim Test As DBDictionary = tr.GetObject(btr.ExtensionDictionary, OpenMode.ForRead, True)
-                                    For Each z In Test
+                                    Dim ExtDictionary As DBDictionary = tr.GetObject(btr.ExtensionDictionary, OpenMode.ForRead, True)
+                                    For Each z In ExtDictionary
                                     Next
-                                    Dim myID As ObjectId = (tr.GetObject(Test.GetAt("ACAD_ENHANCEDBLOCK"), OpenMode.ForRead, True)).ObjectId
+                                    Dim myID As ObjectId = (tr.GetObject(ExtDictionary.GetAt("ACAD_ENHANCEDBLOCK"), OpenMode.ForRead, True)).ObjectId
                                     Dim Eval As Autodesk.AutoCAD.Internal.DatabaseServices.EvalGraph = tr.GetObject(myID, OpenMode.ForRead)
                                     Dim allNodeIds() As Integer = Eval.GetAllNodes
 
@@ -686,7 +684,7 @@ Public Module UKIESIGNER
             ' The rename must come before the directional update, which finds the definition by
             ' the new name. It also frees the base name, so another style of the same sign can be
             ' imported later as a separate definition.
-            If Not RenameBlockRecord(CurrentlyOpenDrawing, (SignInformation.BaseBlockName), NewBlockName) Then
+            If Not RenameBlockRecord(CurrentlyOpenDrawing, SignInformation.BaseBlockName, NewBlockName) Then
                 MsgBox("Error: The insertion workflow encountered an issue renaming the temp block. Aborting!", vbOK + vbExclamation, "Error")
                 Exit Sub
             End If
@@ -814,28 +812,28 @@ Public Module UKIESIGNER
     ''' </summary>
     Public Function CompileData(SchDB As List(Of SignInfo), BlockRecord As BlockTableRecord) As SignInfo
 
-        Dim HunToldTarget As String = BlockRecord.Name
-        Dim SignInform As SignInfo = ExtractData(SchDB, HunToldTarget, BlockRecord)
+        Dim LookupName As String = BlockRecord.Name
+        Dim SignInform As SignInfo = ExtractData(SchDB, LookupName, BlockRecord)
 
 
         If IsNothing(SignInform) = True Then
             ' Keeps the text before the first dot plus one following character, e.g. "601.1xyz"
             ' gives "601.1".
             If BlockRecord.Name.Contains(".") Then
-                HunToldTarget = BlockRecord.Name.Split(".")(0) & "." & Strings.Left(BlockRecord.Name.Split(".")(1), 1)
-                SignInform = ExtractData(SchDB, HunToldTarget, BlockRecord)
+                LookupName = BlockRecord.Name.Split(".")(0) & "." & Strings.Left(BlockRecord.Name.Split(".")(1), 1)
+                SignInform = ExtractData(SchDB, LookupName, BlockRecord)
 
 
             End If
             ' Runs only when the dot lookup found nothing. E.g. "ABC_1" looks up "ABC".
             If IsNothing(SignInform) AndAlso BlockRecord.Name.Contains("_") Then
-                HunToldTarget = BlockRecord.Name.Split("_")(0)
-                SignInform = ExtractData(SchDB, HunToldTarget, BlockRecord)
+                LookupName = BlockRecord.Name.Split("_")(0)
+                SignInform = ExtractData(SchDB, LookupName, BlockRecord)
             End If
             If IsNothing(SignInform) Then
                 ' Last resort: the first four characters, or the whole name if it is shorter.
-                HunToldTarget = Left(BlockRecord.Name, 4)
-                SignInform = ExtractData(SchDB, HunToldTarget, BlockRecord)
+                LookupName = Left(BlockRecord.Name, 4)
+                SignInform = ExtractData(SchDB, LookupName, BlockRecord)
             End If
         End If
 
