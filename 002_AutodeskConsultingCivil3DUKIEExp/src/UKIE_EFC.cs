@@ -119,7 +119,6 @@ namespace Autodesk.Consulting.Civil3D.UKIE_ExportForConstruction
                         c.FeatureLine = new List<string>();
                     }
 
-                    string selectedItem = lstCorridorFeatureLines.SelectedItem.ToString();
                     // CheckOnClick means selecting an item also toggles its check, so this handler
                     // records the new state in the saved list for the current corridor. Checking
                     // the same item twice adds its name twice, since Add does not test for
@@ -149,7 +148,6 @@ namespace Autodesk.Consulting.Civil3D.UKIE_ExportForConstruction
                         s.FeatureLine = new List<string>();
                     }
 
-                    string selectedItem = lstSiteFeatureLines.SelectedItem.ToString();
                     if (lstSiteFeatureLines.GetItemCheckState(lstSiteFeatureLines.SelectedIndex) == CheckState.Checked)
                     {
                         s.FeatureLine.Add(lstSiteFeatureLines.SelectedItem.ToString());
@@ -195,7 +193,6 @@ namespace Autodesk.Consulting.Civil3D.UKIE_ExportForConstruction
 
             using (AcApDbMgd.Transaction tr = acDoc.TransactionManager.StartTransaction())
             {
-                var test = civDoc.CorridorCollection;
                 foreach (AcApDbMgd.ObjectId corridorId in civDoc.CorridorCollection)
                 {
                     Autodesk.Civil.DatabaseServices.Corridor corridor = tr.GetObject(corridorId, AcApDbMgd.OpenMode.ForRead) as Autodesk.Civil.DatabaseServices.Corridor;
@@ -280,9 +277,9 @@ namespace Autodesk.Consulting.Civil3D.UKIE_ExportForConstruction
             using (AcApDbMgd.Transaction acTrans = acDoc.TransactionManager.StartTransaction())
             {
                 List<string> NoDuplicates = new List<string>();
-                foreach (AcApDbMgd.ObjectId cID in civDoc.GetSiteIds())
+                foreach (AcApDbMgd.ObjectId siteId in civDoc.GetSiteIds())
                 {
-                    Autodesk.Civil.DatabaseServices.Site site = acTrans.GetObject(cID, AcApDbMgd.OpenMode.ForRead) as Autodesk.Civil.DatabaseServices.Site;
+                    Autodesk.Civil.DatabaseServices.Site site = acTrans.GetObject(siteId, AcApDbMgd.OpenMode.ForRead) as Autodesk.Civil.DatabaseServices.Site;
                     AcApDbMgd.ObjectIdCollection fls = site.GetFeatureLineIds();
 
                     if (str == "<All Sites>")
@@ -333,19 +330,19 @@ namespace Autodesk.Consulting.Civil3D.UKIE_ExportForConstruction
 
             using (AcApDbMgd.Transaction tr = acDoc.TransactionManager.StartTransaction())
             {
-                foreach (AcApDbMgd.ObjectId corridorId in civDoc.GetSiteIds())
+                foreach (AcApDbMgd.ObjectId siteId in civDoc.GetSiteIds())
                 {
-                    Autodesk.Civil.DatabaseServices.Site siteName = tr.GetObject(corridorId, AcApDbMgd.OpenMode.ForRead) as Autodesk.Civil.DatabaseServices.Site;
-                    cmbSites.Items.Add(siteName.Name);
+                    Autodesk.Civil.DatabaseServices.Site site = tr.GetObject(siteId, AcApDbMgd.OpenMode.ForRead) as Autodesk.Civil.DatabaseServices.Site;
+                    cmbSites.Items.Add(site.Name);
 
                     // maintain class list as well
-                    var search = siteName.Name;
+                    var search = site.Name;
                     var s = XMLUtils.dwg.Sites.SingleOrDefault(f => f.Name == search);
                     if (s == null)
                     {
                         XMLUtils.dwg.Sites.Add(new XMLSite()
                         {
-                            Name = siteName.Name
+                            Name = site.Name
                         });
                     }
 
@@ -562,21 +559,12 @@ namespace Autodesk.Consulting.Civil3D.UKIE_ExportForConstruction
 
             try
             {
-                double percent = 1;
                 // A copy is walked, since joined polylines leave polysToJoin during the loop.
                 foreach (AcDbBaseMgd.ObjectId pID in polysToJoin.Cast<AcDbBaseMgd.ObjectId>().ToList())
                 {
                     if (!polysToJoin.Contains(pID)) { continue; }
                     using (AcApMgdApp.DocumentLock Lock = acDoc.LockDocument())
                     {
-                        // Dividing on each pass makes percent shrink toward zero rather than track
-                        // progress: with 4 polylines it goes 1 to 0.25, then 1.25 to 0.3125. The
-                        // value is never read, so progress shown to the user comes only from
-                        // ProgressUp calls in BtnExport_Click.
-                        percent = percent / polysToJoin.Count;
-                        AcApMgdApp.DocumentCollection dm = AcAp.Application.DocumentManager;
-                        Autodesk.AutoCAD.EditorInput.Editor ed = dm.MdiActiveDocument.Editor;
-
                         using (AcDbBaseMgd.Transaction tr = acDoc.TransactionManager.StartTransaction())
                         {
                             AcDbBaseMgd.Entity polyA = (AcDbBaseMgd.Entity)tr.GetObject(pID, AcApDbMgd.OpenMode.ForRead);
@@ -616,8 +604,6 @@ namespace Autodesk.Consulting.Civil3D.UKIE_ExportForConstruction
                         }
                     }
 
-                    percent = (percent + 1);
-
                     // Do the clean up
                     foreach (AcDbBaseMgd.ObjectId obj in polysToRemove)
                     {
@@ -641,11 +627,6 @@ namespace Autodesk.Consulting.Civil3D.UKIE_ExportForConstruction
 
                 using (AcDbBaseMgd.Database newDb = new AcDbBaseMgd.Database(true, true))
                 {
-                    // Always the source database: the Id and the new database's model space Id are
-                    // paired so cloning copies the entities without any layer, linetype or style
-                    // records they reference beyond what WblockCloneObjects brings along with
-                    // them.
-                    AcDbBaseMgd.ObjectId idActDoc = AcDbBaseMgd.SymbolUtilityServices.GetBlockModelSpaceId(db);    //find the active drawings modelspace id.
                     AcDbBaseMgd.ObjectId newDbModelSpaceId = AcDbBaseMgd.SymbolUtilityServices.GetBlockModelSpaceId(newDb);   //get the newb dbs modelspaceId.
 
                     AcDbBaseMgd.IdMapping mapping = new AcDbBaseMgd.IdMapping(); //init the idmapping
@@ -680,17 +661,14 @@ namespace Autodesk.Consulting.Civil3D.UKIE_ExportForConstruction
                 {
                     try
                     {
-                        double percent = 1;
                         foreach (AcDbBaseMgd.ObjectId pID in polysToJoin)
                         {
-                            percent = percent / polysToJoin.Count;
                             // Each 3D polyline gets its own transaction and document lock inside
                             // Create2DPolyFrom3DPoly; the outer transaction here only wraps them.
                             // An exception part way through stops creating further 2D polylines
                             // but still commits what was made.
                             Create2DPolyFrom3DPoly(pID, ref polysToJoin2D);
                         }
-                        percent = (percent + 1);                        
                     }
                     catch
                     {
@@ -705,7 +683,6 @@ namespace Autodesk.Consulting.Civil3D.UKIE_ExportForConstruction
                 using (AcDbBaseMgd.Database newDb = new AcDbBaseMgd.Database(true, true))
                 {
                     // Find modelspace
-                    AcDbBaseMgd.ObjectId idActDoc = AcDbBaseMgd.SymbolUtilityServices.GetBlockModelSpaceId(db);    //find the active drawings modelspace id.
                     AcDbBaseMgd.ObjectId newDbModelSpaceId = AcDbBaseMgd.SymbolUtilityServices.GetBlockModelSpaceId(newDb);   //get the newb dbs modelspaceId.
 
                     // Add polylines to new drawing
@@ -735,10 +712,8 @@ namespace Autodesk.Consulting.Civil3D.UKIE_ExportForConstruction
                 {
                     try
                     {
-                        double percent = 1;
                         foreach (AcDbBaseMgd.ObjectId pID in polysToJoin)
                         {
-                            percent = percent / polysToJoin.Count;
 
                             AcDbBaseMgd.Polyline3d PolylineToErase;
                             // The cast to Polyline3d throws for any other entity type; the catch
@@ -747,7 +722,6 @@ namespace Autodesk.Consulting.Civil3D.UKIE_ExportForConstruction
                             PolylineToErase = (AcDbBaseMgd.Polyline3d)tr.GetObject(pID, AcApDbMgd.OpenMode.ForWrite);
                             PolylineToErase.Erase();
                         }
-                        percent = (percent + 1);
                     }
                     catch
                     {
@@ -815,12 +789,12 @@ namespace Autodesk.Consulting.Civil3D.UKIE_ExportForConstruction
                         // get the 3d vertice
                         foreach (AcDbBaseMgd.ObjectId vID in poly3d)  //foreach vertex in the 3d polyline
                         {
-                            AcDbBaseMgd.PolylineVertex3d Blah = (AcDbBaseMgd.PolylineVertex3d)tr.GetObject(vID, AcApDbMgd.OpenMode.ForRead);
+                            AcDbBaseMgd.PolylineVertex3d vertex = (AcDbBaseMgd.PolylineVertex3d)tr.GetObject(vID, AcApDbMgd.OpenMode.ForRead);
 
                             // Z is dropped: each 3D vertex becomes a 2D point at its X and Y, with
                             // zero bulge and widths, so arcs are not produced. Vertices are added
                             // in order, so counter always equals the current vertex count.
-                            polyLine2D.AddVertexAt(counter, new AcGe.Point2d(Blah.Position.X, Blah.Position.Y), (double)0, (double)0, (double)0);
+                            polyLine2D.AddVertexAt(counter, new AcGe.Point2d(vertex.Position.X, vertex.Position.Y), 0, 0, 0);
                             counter = counter + 1;
 
                         }
