@@ -76,15 +76,3 @@ Public Class CtrlProgressBar
         m_GroupBox.Visible = False
     End Sub
 End Class
-
-''' <summary>
-''' Declared by the report form; this report does not use it.
-''' </summary>
-Public Class CtrlProfileListView
-End Class
-
-''' <summary>
-''' Declared by the report form; this report does not use it.
-''' </summary>
-Public Class CtrlStationTextBox
-End Class

@@ -49,11 +49,6 @@ Public Class ReportForm_RailTurnout
     ' ProgressBar
     Dim ctlProgressBar As CtrlProgressBar
 
-    ' Controls that require initialisation
-    Dim ctlProfileListView As CtrlProfileListView
-    Dim ctlStartStation As CtrlStationTextBox
-    Dim ctlEndStation As CtrlStationTextBox
-
 #End Region
 
 
@@ -62,7 +57,7 @@ Public Class ReportForm_RailTurnout
     ''' <summary>
     ''' Initializes the form
     ''' </summary>
-    Private Sub ReportForm_DetailedGeometry_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
+    Private Sub ReportForm_RailTurnout_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
 
         Try
             Dim db As Database = Autodesk.AutoCAD.ApplicationServices.Core.Application.DocumentManager.MdiActiveDocument.Database
@@ -84,7 +79,6 @@ Public Class ReportForm_RailTurnout
             Dim id As ObjectId
             Dim Turnout As Turnout
 
-            Dim CivDoc As CivilDocument = CivilApplication.ActiveDocument
             ' Load languages
             For Each language In GetLanguages(My.Resources.LanguageResources.translations)
                 ComboBoxLingo.Items.Add(language)
@@ -104,8 +98,6 @@ Public Class ReportForm_RailTurnout
                     Dim points = Turnout.GetCriticalPoints("default")
                     'Add the critical points to the dictionary (ptSequence)
                     For Each ptcName In points
-                        Dim apt = Turnout.GetCriticalPointType("default", ptcName)
-
                         ' Critical point names are collected once across all turnouts. When
                         ' several turnouts share a name, the type from the first turnout read is
                         ' kept.
@@ -178,13 +170,13 @@ Public Class ReportForm_RailTurnout
 
             ' With no turnout selected, SelectedItem is Nothing and the call throws into the catch
             ' below.
-            Dim Turnoutname As ObjectId = TurnoutListings(ComboBoxTurnouts.SelectedItem.ToString)
+            Dim TurnoutId As ObjectId = TurnoutListings(ComboBoxTurnouts.SelectedItem.ToString)
             Dim tr As Transaction
             Dim Turnout As Turnout
 
             tr = Autodesk.AutoCAD.ApplicationServices.Core.Application.DocumentManager.MdiActiveDocument.Database.TransactionManager.StartTransaction
             Using tr
-                Turnout = TryCast(tr.GetObject(Turnoutname, OpenMode.ForRead), Turnout)
+                Turnout = TryCast(tr.GetObject(TurnoutId, OpenMode.ForRead), Turnout)
 
                 lvToProcessItems(1) = Turnout.TurnoutModelName
 
@@ -195,7 +187,6 @@ Public Class ReportForm_RailTurnout
             lvToProcessItems(4) = [TextBoxDiverted].Text  'DivertedAlignment
             lvToProcessItems(5) = ComboBoxDivertedProfile.Text  'DivertedProfile
             Dim lvToProcessItem As New ListViewItem(lvToProcessItems)
-            Dim lvToProcessItems_obj As Object = lvToProcessItems
             ' These tags are set by the turnout and profile selection handlers. A profile tag
             ' stays Nothing when "None" is chosen or no profile name matches.
             lvToProcessItem.SubItems(0).Tag = ComboBoxTurnouts.Tag 'turnouts
@@ -230,7 +221,7 @@ Public Class ReportForm_RailTurnout
                 Dim lvi As ListViewItem = ListViewToProcess.Items.Add(lvToProcessItem)
                 ' The row Tag must stay the string array, since the duplicate check above indexes
                 ' it cell by cell.
-                lvi.Tag = lvToProcessItems_obj
+                lvi.Tag = lvToProcessItems
             End If
 
         Catch ex As System.Exception
@@ -245,17 +236,17 @@ Public Class ReportForm_RailTurnout
     ''' <summary>
     ''' Write Section details.
     ''' </summary>
-    ''' <param name="ReportingCollection"></param>
+    ''' <param name="ReportingItem"></param>
     ''' <param name="oHtmlWriter"></param>
     ''' <remarks></remarks>
-    Private Sub AppendReport(ByVal ReportingCollection As ListViewItem, ByVal oHtmlWriter As ReportWriter)
+    Private Sub AppendReport(ByVal ReportingItem As ListViewItem, ByVal oHtmlWriter As ReportWriter)
 
-        If ReportingCollection Is Nothing Or oHtmlWriter Is Nothing Then Exit Sub
+        If ReportingItem Is Nothing Or oHtmlWriter Is Nothing Then Exit Sub
 
         ' SubItems(0).Tag holds the Turnout object stored by ButtonAdd. Cells 2 to 5 hold the
         ' alignments and profiles in the same layout. Each is opened again in the report's
         ' transaction.
-        Dim Turnoutname As Turnout = TryCast(Reopened(ReportingCollection.SubItems(0).Tag), Turnout)
+        Dim Turnout As Turnout = TryCast(Reopened(ReportingItem.SubItems(0).Tag), Turnout)
 
 
         oHtmlWriter.RenderHr()
@@ -268,7 +259,7 @@ Public Class ReportForm_RailTurnout
         oHtmlWriter.TrEnd()
 
         oHtmlWriter.TrBegin()
-        oHtmlWriter.RenderTd(ReportingCollection.SubItems(0).Text & " (" & Turnoutname.CatalogName & ":" & ReportingCollection.SubItems(1).Text & ")", False, "left", Nothing, Nothing, Nothing, Nothing, Nothing)
+        oHtmlWriter.RenderTd(ReportingItem.SubItems(0).Text & " (" & Turnout.CatalogName & ":" & ReportingItem.SubItems(1).Text & ")", False, "left", Nothing, Nothing, Nothing, Nothing, Nothing)
         oHtmlWriter.TrEnd()
 
 
@@ -284,7 +275,7 @@ Public Class ReportForm_RailTurnout
 
         oHtmlWriter.TrEnd()
         oHtmlWriter.TrBegin()
-        oHtmlWriter.RenderTd(Translate("Side") & ": <font color = 'blue'>" & Turnoutname.TurnoutSide.ToString() & "</font>  " & Translate("Direction") & ":  <font color = 'blue'>" & Turnoutname.TurnoutDirection.ToString() & "</font>", False, "left", Nothing, Nothing, Nothing, Nothing, Nothing)
+        oHtmlWriter.RenderTd(Translate("Side") & ": <font color = 'blue'>" & Turnout.TurnoutSide.ToString() & "</font>  " & Translate("Direction") & ":  <font color = 'blue'>" & Turnout.TurnoutDirection.ToString() & "</font>", False, "left", Nothing, Nothing, Nothing, Nothing, Nothing)
         oHtmlWriter.TrEnd()
         oHtmlWriter.TableEnd()
 
@@ -294,7 +285,7 @@ Public Class ReportForm_RailTurnout
 
         oHtmlWriter.TrEnd()
         oHtmlWriter.TrBegin()
-        oHtmlWriter.RenderTd(Translate("Alignment") & ": <font color = 'blue'>" & ReportingCollection.SubItems(2).Text & "</font>  " & Translate("Profile") & ":  <font color = 'blue'>" & ReportingCollection.SubItems(3).Text & "</font>", False, "left", Nothing, Nothing, Nothing, Nothing, Nothing)
+        oHtmlWriter.RenderTd(Translate("Alignment") & ": <font color = 'blue'>" & ReportingItem.SubItems(2).Text & "</font>  " & Translate("Profile") & ":  <font color = 'blue'>" & ReportingItem.SubItems(3).Text & "</font>", False, "left", Nothing, Nothing, Nothing, Nothing, Nothing)
         oHtmlWriter.TrEnd()
         oHtmlWriter.TableEnd()
 
@@ -304,7 +295,7 @@ Public Class ReportForm_RailTurnout
 
         oHtmlWriter.TrEnd()
         oHtmlWriter.TrBegin()
-        oHtmlWriter.RenderTd(Translate("Alignment") & ": <font color = 'blue'>" & ReportingCollection.SubItems(4).Text & "</font>  " & Translate("Profile") & ":  <font color = 'blue'>" & ReportingCollection.SubItems(5).Text & "</font>", False, "left", Nothing, Nothing, Nothing, Nothing, Nothing)
+        oHtmlWriter.RenderTd(Translate("Alignment") & ": <font color = 'blue'>" & ReportingItem.SubItems(4).Text & "</font>  " & Translate("Profile") & ":  <font color = 'blue'>" & ReportingItem.SubItems(5).Text & "</font>", False, "left", Nothing, Nothing, Nothing, Nothing, Nothing)
         oHtmlWriter.TrEnd()
         oHtmlWriter.TableEnd()
 
@@ -321,10 +312,10 @@ Public Class ReportForm_RailTurnout
 
         ' A missing or unparsable "Tolerance" parameter leaves dTolerance at 0, and a tolerance of
         ' 0 turns the offset check off below.
-        Dim aAllParameters As String() = Turnoutname.GetCustomParameters()
+        Dim aAllParameters As String() = Turnout.GetCustomParameters()
         Dim dTolerance As Double = 0.0
         If aAllParameters.Contains("Tolerance") Then
-            Double.TryParse(Turnoutname.GetCustomParameterValue("Tolerance").ToString(), dTolerance)
+            Double.TryParse(Turnout.GetCustomParameterValue("Tolerance").ToString(), dTolerance)
         End If
 
         'Draw the critical points table rows.  Use the ListViewCriticals
@@ -332,7 +323,7 @@ Public Class ReportForm_RailTurnout
             ' Rows follow the order of the critical points list, so the move buttons set the
             ' report order. Points this turnout does not have are skipped; ToolTipText holds the
             ' full point name.
-            If Turnoutname.GetCriticalPoints("default").Contains(ptlsv.ToolTipText) Then
+            If Turnout.GetCriticalPoints("default").Contains(ptlsv.ToolTipText) Then
 
                 Dim dCurrStation, dCurrOffset As Double
                 ' NaN means no station was found; an elevation is looked up only for a found
@@ -343,11 +334,11 @@ Public Class ReportForm_RailTurnout
                 dCurrOffset = Double.NaN
                 oHtmlWriter.TrBegin()
                 oHtmlWriter.RenderTd(ptlsv.ToolTipText, False, "left", Nothing, Nothing, Nothing, Nothing, Nothing)
-                Dim ptLocation As Autodesk.AutoCAD.Geometry.Point2d = Turnoutname.GetCriticalPointLocation("default", ptlsv.ToolTipText)
+                Dim ptLocation As Autodesk.AutoCAD.Geometry.Point2d = Turnout.GetCriticalPointLocation("default", ptlsv.ToolTipText)
                 oHtmlWriter.RenderTd(FormatCoordSettings(ptLocation.X), False, "left", Nothing, Nothing, Nothing, Nothing, Nothing)
                 oHtmlWriter.RenderTd(FormatCoordSettings(ptLocation.Y), False, "left", Nothing, Nothing, Nothing, Nothing, Nothing)
 
-                Dim oMainAlign As Alignment = TryCast(Reopened(ReportingCollection.SubItems(2).Tag), Alignment)
+                Dim oMainAlign As Alignment = TryCast(Reopened(ReportingItem.SubItems(2).Tag), Alignment)
                 Dim sStation As String = "---"
                 Dim bOffsetError As Boolean = False
                 Try
@@ -367,7 +358,7 @@ Public Class ReportForm_RailTurnout
                 Catch
                 End Try
 
-                Dim oDivAlign As Alignment = TryCast(Reopened(ReportingCollection.SubItems(4).Tag), Alignment)
+                Dim oDivAlign As Alignment = TryCast(Reopened(ReportingItem.SubItems(4).Tag), Alignment)
                 Dim sDivStation As String = "---"
 
                 Try
@@ -399,8 +390,8 @@ Public Class ReportForm_RailTurnout
                 End If
                 ' The elevation uses the station found on the same alignment. The profile comes
                 ' from the sub-item tag set when the row was added.
-                If Not (Double.IsNaN(dMainStation)) And ReportingCollection.SubItems(3).Text <> "None" Then
-                    Dim profSec As Profile = TryCast(Reopened(ReportingCollection.SubItems(3).Tag), Profile)
+                If Not (Double.IsNaN(dMainStation)) And ReportingItem.SubItems(3).Text <> "None" Then
+                    Dim profSec As Profile = TryCast(Reopened(ReportingItem.SubItems(3).Tag), Profile)
                     ElevationPartOfMainStr = " (" & FormatElevSettings(profSec.ElevationAt(dMainStation)) & ")"
                 End If
                 oHtmlWriter.RenderTd(sStation & ElevationPartOfMainStr, False, "left", Nothing, Nothing, Nothing, Nothing, Nothing)
@@ -410,8 +401,8 @@ Public Class ReportForm_RailTurnout
                 If sDivStation = "---" Then
                     ElevationPartOfDivStr = ""
                 End If
-                If Not (Double.IsNaN(dDivStation)) And ReportingCollection.SubItems(5).Text <> "None" Then
-                    Dim profSec As Profile = TryCast(Reopened(ReportingCollection.SubItems(5).Tag), Profile)
+                If Not (Double.IsNaN(dDivStation)) And ReportingItem.SubItems(5).Text <> "None" Then
+                    Dim profSec As Profile = TryCast(Reopened(ReportingItem.SubItems(5).Tag), Profile)
                     ElevationPartOfDivStr = " (" & FormatElevSettings(profSec.ElevationAt(dDivStation)) & ")"
                 End If
                 oHtmlWriter.RenderTd(sDivStation & ElevationPartOfDivStr, False, "left", Nothing, Nothing, Nothing, Nothing, Nothing)
@@ -566,7 +557,7 @@ Public Class ReportForm_RailTurnout
     Private Sub ComboBoxTurnouts_SelectedValueChanged(sender As Object, e As EventArgs) Handles ComboBoxTurnouts.SelectedValueChanged
 
         Try
-            Dim Turnoutname As ObjectId = TurnoutListings(ComboBoxTurnouts.SelectedItem.ToString)
+            Dim TurnoutId As ObjectId = TurnoutListings(ComboBoxTurnouts.SelectedItem.ToString)
             ComboBoxMainLineProfile.Items.Clear()
             ComboBoxMainLineProfile.Items.Add("None")
             ComboBoxMainLineProfile.Tag = Nothing
@@ -578,7 +569,7 @@ Public Class ReportForm_RailTurnout
 
             tr = Autodesk.AutoCAD.ApplicationServices.Core.Application.DocumentManager.MdiActiveDocument.Database.TransactionManager.StartTransaction
             Using tr
-                Turnout = TryCast(tr.GetObject(Turnoutname, OpenMode.ForRead), Turnout)
+                Turnout = TryCast(tr.GetObject(TurnoutId, OpenMode.ForRead), Turnout)
                 ComboBoxTurnouts.Tag = Turnout
                 Dim mainalignmentId As ObjectId = Turnout.MainAlignmentId
                 Dim DivertedAlignmentId As ObjectId = Turnout.GetDivertedAlignmentId("default")
@@ -767,7 +758,6 @@ Public Class ReportForm_RailTurnout
 
             If per.Status = PromptStatus.OK Then
                 Using tr As Transaction = doc.TransactionManager.StartTransaction
-                    Dim db As Database = doc.Database
                     Dim id As ObjectId = per.ObjectId
                     ' Retrieve the selected turnout
                     Dim Turnout As Turnout = TryCast(tr.GetObject(id, OpenMode.ForRead), Turnout)
@@ -800,12 +790,12 @@ Public Class ReportForm_RailTurnout
     ''' Returns the language names from the resource's first line. An empty resource, a missing
     ''' first line or any read failure yields the single entry "No Languages".
     ''' </summary>
-    Private Function GetLanguages(LanguageFileName As Byte()) As List(Of String)
+    Private Function GetLanguages(LanguageFile As Byte()) As List(Of String)
 
         Try
             Dim language As String
 
-            Using stream As Stream = New MemoryStream(LanguageFileName)
+            Using stream As Stream = New MemoryStream(LanguageFile)
                 If stream.Length() = 0 Then
                     Return New List(Of String) From {"No Languages"}
                 End If
@@ -841,9 +831,9 @@ Public Class ReportForm_RailTurnout
     ''' Language "deutsch" gives column 1, so the row "Easting,Rechtswert" turns "easting" into
     ''' "Rechtswert".
     ''' </summary>
-    Private Function GetTranslation(LanguageFileName As Byte(), Language As String, GenericTerm As String) As String
+    Private Function GetTranslation(LanguageFile As Byte(), Language As String, GenericTerm As String) As String
         Try
-            Using stream As Stream = New MemoryStream(LanguageFileName)
+            Using stream As Stream = New MemoryStream(LanguageFile)
                 If stream.Length() = 0 Then
                     Return "Unknown Text"
                 End If
