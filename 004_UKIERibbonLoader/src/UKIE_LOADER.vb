@@ -151,7 +151,7 @@ Public Class UKIE_LOADER
                 Dim appSettingsElements As IEnumerable(Of XElement) =
                   xdoc.Descendants("appSettings").Descendants("add")
 
-                Dim settings As New Dictionary(Of String, String)
+                Dim settings As Dictionary(Of String, String)
                 ' A duplicate key or an add element without a key attribute throws here. The empty
                 ' Catch then leaves all four settings False for this run.
                 settings = appSettingsElements.ToDictionary(
@@ -178,7 +178,7 @@ Public Class UKIE_LOADER
             'add code to buttons on ribbon
             ON_BITMAP = ToBitmapImage(My.Resources.Resources.UKIE_ON_32x32, 32, 32)
             OFF_BITMAP = ToBitmapImage(My.Resources.Resources.UKIE_OFF_32x32, 32, 32)
-            Dim UKIE_TPButtonid1 As String = "UKIE_TP_TOGGLE"
+            Dim UKIE_TPButtonID As String = "UKIE_TP_TOGGLE"
 
             Dim UKIETabID As String = "UKIE.RBNU_250_0B496"
             Dim UKIEPanelID As String = "RBNU_250_56CC2"
@@ -205,7 +205,7 @@ Public Class UKIE_LOADER
                     UKIEPanel = UKIETab.FindPanel(UKIEPanelID)
                     If Not UKIEPanel Is Nothing Then
                         ' Find the existing TP button
-                        Control_Button = CType(UKIEPanel.FindItem(UKIE_TPButtonid1, True), RibbonCommandButton)
+                        Control_Button = CType(UKIEPanel.FindItem(UKIE_TPButtonID, True), RibbonCommandButton)
                     End If
 
                     oldUKIE_TabLocation = ribbonTabs.IndexOf(UKIETab)
@@ -252,7 +252,7 @@ Public Class UKIE_LOADER
             If Not Control_Button Is Nothing And Application.GetSystemVariable("CPROFILE") = "<<C3D_UKIE>>" And AddUKIEtoHomeRibbon = True Then
                 Dim CivilHomeTab As RibbonTab = Nothing
                 Dim TPPanel_CIVIL As RibbonPanel = Nothing
-                Dim UNKNOWN_BUTTON_ON_HOME_RIBBON As RibbonToggleButton = Nothing
+                Dim VIEWER_BUTTON_ON_HOME_RIBBON As RibbonToggleButton = Nothing
                 Dim TPButton_ON_HOME_RIBBON As RibbonToggleButton = Nothing
 
                 'add buttons to home ribbon
@@ -270,9 +270,8 @@ Public Class UKIE_LOADER
 
                             'populate buttons from icon array controls
                             If CivilTPpanelSource.Items(6).Id = "AeccToolPaletteCommandToggleButton" And TPPanel_CIVIL.Source.Items(0).Id = "AeccToolspaceCommandToggleButton" And TPPanel_CIVIL.Source.Items(6).Id = "AECC_AecObjectViewer" Then
-                                UNKNOWN_BUTTON_ON_HOME_RIBBON = CType(TPPanel_CIVIL.Source.Items(6), RibbonToggleButton)
+                                VIEWER_BUTTON_ON_HOME_RIBBON = CType(TPPanel_CIVIL.Source.Items(6), RibbonToggleButton)
                                 TPButton_ON_HOME_RIBBON = CType(CivilTPpanelSource.Items(6), RibbonToggleButton)
-                                Dim PrototypeButtonText As RibbonToggleButton = CType(TPPanel_CIVIL.Source.Items(0), RibbonToggleButton)
 
                                 Try
                                     New_Button_On_Home_Ribbon = New RibbonCommandButton()
@@ -302,9 +301,9 @@ Public Class UKIE_LOADER
                                         TPPanel_CIVIL.Source.Items.Insert(2, New_Button_On_Home_Ribbon)
 
                                         'replace the Icon so it is in the correct location
-                                        TPPanel_CIVIL.Source.Items.Remove(UNKNOWN_BUTTON_ON_HOME_RIBBON)
+                                        TPPanel_CIVIL.Source.Items.Remove(VIEWER_BUTTON_ON_HOME_RIBBON)
                                         CivilTPpanelSource.Items.Remove(TPButton_ON_HOME_RIBBON)
-                                        CivilTPpanelSource.Items.Insert(6, UNKNOWN_BUTTON_ON_HOME_RIBBON)
+                                        CivilTPpanelSource.Items.Insert(6, VIEWER_BUTTON_ON_HOME_RIBBON)
                                         TPPanel_CIVIL.Source.Items.Insert(6, TPButton_ON_HOME_RIBBON)
                                     End If
                                 Catch
@@ -411,7 +410,7 @@ Public Class UKIE_LOADER
 
                         ElseIf WorkingVariable = 1 Then
                             'ON
-                            If Not ON_BITMAP Is Nothing Then
+                            If Not OnBitMap Is Nothing Then
                                 .LargeImage = OnBitMap  'large Image
                                 .Image = OnBitMap  '16 x 16 image
                             End If
