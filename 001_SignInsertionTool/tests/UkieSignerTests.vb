@@ -1,8 +1,8 @@
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 ''' <summary>
-''' UKIESIGNER's calls that take no SignInfo (jobs S7 to S12), on signs.dwg opened through the
-''' host's stand-in as the active document.
+''' UKIESIGNER's calls that take no SignInfo, on signs.dwg opened through the host's stand-in as
+''' the active document.
 ''' </summary>
 Public Class UkieSignerTests
     Private ReadOnly doc As Document
@@ -30,7 +30,7 @@ Public Class UkieSignerTests
     End Function
 
     <Fact>
-    Public Sub S7_InsertBlockPlacesAScaledReferenceWithAttributeCopies()
+    Public Sub InsertBlockPlacesAScaledReferenceWithAttributeCopies()
         Assert.True(DoesBlockExist(doc, "601.1"))
         Assert.False(DoesBlockExist(doc, "601.2"))
 
@@ -48,7 +48,7 @@ Public Class UkieSignerTests
     End Sub
 
     <Fact>
-    Public Sub S8_OnlyListedMissingLayersAreCreatedWithTheirColour()
+    Public Sub OnlyListedMissingLayersAreCreatedWithTheirColour()
         GenerateSignageLayers()
         GenerateSignageLayers()
         Assert.Equal(17, SignageLayers.Count)
@@ -64,7 +64,7 @@ Public Class UkieSignerTests
     End Sub
 
     <Fact>
-    Public Sub S9_RenameUpdateAndDeleteBlockReferences()
+    Public Sub RenameUpdateAndDeleteBlockReferences()
         Assert.True(RenameBlockRecord(doc, "601.1", "DS2-M-12"))
         Assert.False(DoesBlockExist(doc, "601.1"))
         Assert.True(DoesBlockExist(doc, "DS2-M-12"))
@@ -81,7 +81,7 @@ Public Class UkieSignerTests
     End Sub
 
     <Fact>
-    Public Sub S10_OnlyListedTagsGetNewValues()
+    Public Sub OnlyListedTagsGetNewValues()
         Dim ref = ModelSpace().OfType(Of BlockReference).Single()
 
         UpdateAttributeValues(ref.ObjectId, New Dictionary(Of String, String) From {{"B1", "A1"}, {"c1", "LEEDS"}})
@@ -91,7 +91,7 @@ Public Class UkieSignerTests
     End Sub
 
     <Fact>
-    Public Sub S11_SignImageIsFoundByBlockName()
+    Public Sub SignImageIsFoundByBlockName()
         Dim folder = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString())).FullName
         Using image As New Bitmap(7, 3)
             image.Save(Path.Combine(folder, "601.1.png"), Imaging.ImageFormat.Png)
@@ -107,7 +107,7 @@ Public Class UkieSignerTests
     End Sub
 
     <Fact>
-    Public Sub S12_TextStyleAndDirectionalStyleLookups()
+    Public Sub TextStyleAndDirectionalStyleLookups()
         Using tr = doc.Database.TransactionManager.StartTransaction()
             Dim table = CType(tr.GetObject(doc.Database.TextStyleTableId, Autodesk.AutoCAD.DatabaseServices.OpenMode.ForRead), TextStyleTable)
             Assert.Equal(table("TRANSPORTMEDIUM"), GetTextStyleId("TRANSPORTMEDIUM", doc.Database, tr))

@@ -13,7 +13,7 @@ using Xunit;
 namespace Autodesk.Consulting.Civil3D.UKIE_ExportForConstruction.Tests
 {
     /// <summary>
-    /// Jobs E1 to E7 through the UKIE_EFC command and the form's own controls, on a copy of the
+    /// The export jobs through the UKIE_EFC command and the form's own controls, on a copy of the
     /// sample drawing opened through the host's stand-in.
     /// </summary>
     public class ExportTests
@@ -64,7 +64,7 @@ namespace Autodesk.Consulting.Civil3D.UKIE_ExportForConstruction.Tests
         }
 
         [Fact]
-        public void E1_OpenListsCorridorsSitesLayersAndFeatureLines()
+        public void OpenListsCorridorsSitesLayersAndFeatureLines()
         {
             Export(form =>
             {
@@ -81,7 +81,7 @@ namespace Autodesk.Consulting.Civil3D.UKIE_ExportForConstruction.Tests
         }
 
         [Fact]
-        public void E2_ChoosingACorridorOrSiteListsItsFeatureLinesAndRecordsTicks()
+        public void ChoosingACorridorOrSiteListsItsFeatureLinesAndRecordsTicks()
         {
             Export(form =>
             {
@@ -110,7 +110,7 @@ namespace Autodesk.Consulting.Civil3D.UKIE_ExportForConstruction.Tests
         }
 
         [Fact]
-        public void E3_ExportMakes3DPolylinesOfTheTickedFeatureLinesOnTheChosenLayer()
+        public void ExportMakes3DPolylinesOfTheTickedFeatureLinesOnTheChosenLayer()
         {
             Export(form =>
             {
@@ -130,7 +130,7 @@ namespace Autodesk.Consulting.Civil3D.UKIE_ExportForConstruction.Tests
         }
 
         [Fact]
-        public void E4_JoinMakesOnePolylineOfLinesThatMeetEndToEnd()
+        public void JoinMakesOnePolylineOfLinesThatMeetEndToEnd()
         {
             Export(form =>
             {
@@ -149,7 +149,7 @@ namespace Autodesk.Consulting.Civil3D.UKIE_ExportForConstruction.Tests
         }
 
         [Fact]
-        public void E5_SaveInANewDrawingWithA2DDrawingBesideItAndOpenIt()
+        public void SaveInANewDrawingWithA2DDrawingBesideItAndOpenIt()
         {
             var target = Path.Combine(folder, "out", "construction.dwg");
             Directory.CreateDirectory(Path.GetDirectoryName(target));
@@ -176,7 +176,7 @@ namespace Autodesk.Consulting.Civil3D.UKIE_ExportForConstruction.Tests
         }
 
         [Fact]
-        public void E6_MistakesInTheNewDrawingNameExportNothing()
+        public void MistakesInTheNewDrawingNameExportNothing()
         {
             var existing = Path.Combine(folder, "existing.dwg");
             File.WriteAllText(existing, "keep");
@@ -203,7 +203,7 @@ namespace Autodesk.Consulting.Civil3D.UKIE_ExportForConstruction.Tests
         }
 
         [Fact]
-        public void E7_OptionsSelectionsAndTicksAreRestoredOnTheNextOpen()
+        public void OptionsSelectionsAndTicksAreRestoredOnTheNextOpen()
         {
             Export(form =>
             {

@@ -1,7 +1,7 @@
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 ''' <summary>
-''' Jobs R1 to R4 through the UKIE_TURNOUT_REPORT command and the dialog's own controls, on a copy
+''' The report jobs through the UKIE_TURNOUT_REPORT command and the dialog's own controls, on a copy
 ''' of the sample drawing opened through the host's stand-in, then the rules they rest on.
 ''' </summary>
 Public Class TurnoutReportTests
@@ -42,14 +42,14 @@ Public Class TurnoutReportTests
     End Function
 
     <Fact>
-    Public Sub R1_ADrawingWithoutTurnoutsSaysSo()
+    Public Sub ADrawingWithoutTurnoutsSaysSo()
         Report(Sub(form) Assert.True(False, "no dialog expected"), "blank.dwg")
 
         Assert.Equal({"There are no 'Turnouts' in this drawing!"}, driver.Messages)
     End Sub
 
     <Fact>
-    Public Sub R1_OpenListsTurnoutsLanguagesAndCriticalPointsByType()
+    Public Sub OpenListsTurnoutsLanguagesAndCriticalPointsByType()
         Report(Sub(form)
                    Assert.Equal("TO-01|TO-02 = TO-01", Combo(form, "ComboBoxTurnouts"))
                    Assert.Equal("English|Deutsch = English", Combo(form, "ComboBoxLingo"))
@@ -59,7 +59,7 @@ Public Class TurnoutReportTests
     End Sub
 
     <Fact>
-    Public Sub R2_ChoosingOrPickingATurnoutFillsItsAlignmentsAndProfiles()
+    Public Sub ChoosingOrPickingATurnoutFillsItsAlignmentsAndProfiles()
         Console.SetIn(New StringReader("30" & vbLf & "60" & vbLf))
         Report(Sub(form)
                    C(Of ComboBox)(form, "ComboBoxTurnouts").SelectedItem = "TO-02"
@@ -76,7 +76,7 @@ Public Class TurnoutReportTests
     End Sub
 
     <Fact>
-    Public Sub R3_TurnoutsAreAddedOnceMovedAndDeletedAndPointsMoved()
+    Public Sub TurnoutsAreAddedOnceMovedAndDeletedAndPointsMoved()
         Dim html = Path.Combine(folder, "moved.html")
         Report(Sub(form)
                    Dim turnouts = C(Of ListView)(form, "ListViewToProcess")
@@ -123,7 +123,7 @@ Public Class TurnoutReportTests
     End Sub
 
     <Fact>
-    Public Sub R4_CreateReportChecksItsInputsThenWritesTheReport()
+    Public Sub CreateReportChecksItsInputsThenWritesTheReport()
         Dim html = Path.Combine(folder, "report.html")
         ' a user's culture with a decimal comma still reads the tolerance as 0.25
         Dim culture = Threading.Thread.CurrentThread.CurrentCulture
@@ -160,7 +160,7 @@ Public Class TurnoutReportTests
     End Sub
 
     <Fact>
-    Public Sub R4_TheReportIsWrittenInTheChosenLanguageAndFileType()
+    Public Sub TheReportIsWrittenInTheChosenLanguageAndFileType()
         Dim text = Path.Combine(folder, "report.txt")
         Dim word = Path.Combine(folder, "report.doc")
         Report(Sub(form)
